@@ -1,0 +1,30 @@
+Module MiscMethods
+
+    '******************************** Slow operation wait cursor handlers ************************
+    Private lastCursorState As Cursor = Cursors.Default
+
+    Public Sub SetWaitCursor()
+        lastCursorState = Cursor.Current
+        Cursor.Current = Cursors.WaitCursor
+    End Sub
+
+    Public Sub SetDefaultCursor()
+        lastCursorState = Cursor.Current
+        Cursor.Current = Cursors.Default
+    End Sub
+
+    Public Sub RestoreLastCursor()
+        Cursor.Current = lastCursorState
+    End Sub
+
+    '**************************** We declare our version string globally here *******************
+    Public appVersionString As String
+
+    Public Function GenerateFormTitle(ByVal FormName As String)
+        Dim versionString As String = appVersionString
+        Dim titleString As String = "SmartEye " & versionString
+        If FormName <> "" Then titleString &= " :: " & FormName
+        Return titleString
+    End Function
+
+End Module
