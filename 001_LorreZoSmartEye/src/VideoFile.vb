@@ -92,7 +92,7 @@ Public Class VideoFile
             ' Set the upload speed restriction based on schedule and bandwidth throttle
             Dim dayOfWeek As Integer = DateTime.Now.DayOfWeek
             Dim hourOfTheDay As Integer = DateTime.Now.Hour
-            If sharedSettings.ArchivalSchedule(dayOfWeek).HourlyArchival(hourOfTheDay) = SharedSettings.HourArchiveTypes.Throttled Then
+            If sharedSettings.ArchivalSchedule(dayOfWeek).HourlyArchival(hourOfTheDay) = SharedSettings.HourArchiveTypes.GoodQuality Then
                 Select Case SharedSettings.BandwidthThrottlingAmounts(sharedSettings.BandwidthThrottlingIndex)
                     Case Is = "50KB/s"
                         maxSpeed = 51200

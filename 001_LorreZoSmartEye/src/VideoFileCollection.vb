@@ -29,7 +29,7 @@ Public Class VideoFileCollection
             Dim fileMutextSecurity = New MutexSecurity()
             Dim rule As MutexAccessRule = New MutexAccessRule(New System.Security.Principal.SecurityIdentifier(System.Security.Principal.WellKnownSidType.WorldSid, Nothing), MutexRights.FullControl, AccessControlType.Allow)
             fileMutextSecurity.AddAccessRule(rule)
-            FileMutex.SetAccessControl(fileMutextSecurity)
+            If Environment.OSVersion.Platform = PlatformID.Win32NT Then FileMutex.SetAccessControl(fileMutextSecurity)
 
             If FileMutex.WaitOne(15000) = False Then
                 Throw New ApplicationException("Unable to open the video file collection. Another process has this file locked. (Mutex)")
