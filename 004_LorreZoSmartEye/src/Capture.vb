@@ -284,7 +284,7 @@ Public Class Capture
 
             ' The extension follows the configured output format, for example "name" becomes
             ' "name.mp4".
-            If currentSettings.OutputFileFormat = SharedSettings.OutputFileFormats.mp4 Then
+            If currentSettings.OutputFileFormat = SharedSettings.OutputFileFormats.Mp4Format Then
                 SessionData.CurrentEntry.VidCapFileName += ".mp4"
             Else
                 SessionData.CurrentEntry.VidCapFileName += ".wmv"

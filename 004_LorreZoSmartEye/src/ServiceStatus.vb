@@ -2,7 +2,7 @@ Imports System.Net.Mail
 Imports System.ServiceModel
 Imports System.ServiceProcess
 Imports Serilog
-Imports SmartEyeWCFInterfaces
+Imports SmartEyeWCFInterfaces = LorreZo.SmartEye
 
 ''' <summary>
 ''' Shared, process-wide connection state: polls the archive service every second and keeps a duplex
@@ -60,7 +60,7 @@ Public Class ServiceStatus
             ' calls this again once it runs.
             If serviceController.Status <> ServiceControllerStatus.Running Then Exit Sub
             clientOperations = New WCFClientOperations
-            duplexChannelFactory = New DuplexChannelFactory(Of IServerOperations)(clientOperations, New NetNamedPipeBinding, New EndpointAddress("net.pipe://localhost/SmartEyePipe"))
+            duplexChannelFactory = New DuplexChannelFactory(Of IServerOperations)(clientOperations, New NetTcpBinding(SecurityMode.None), New EndpointAddress("net.tcp://localhost:8790/SmartEyeArchiveService"))
             serverOperations = duplexChannelFactory.CreateChannel
             serverOperations.SubscribeForEvents()
             AddHandler clientOperations.StatusUpdated, AddressOf OnStatusUpdated

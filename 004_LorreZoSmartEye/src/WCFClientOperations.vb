@@ -1,5 +1,5 @@
 Imports SharedUtility
-Imports SmartEyeWCFInterfaces
+Imports SmartEyeWCFInterfaces = LorreZo.SmartEye
 Imports System.ServiceModel
 
 ''' <summary>

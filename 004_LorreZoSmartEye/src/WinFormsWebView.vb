@@ -20,6 +20,10 @@ Public Class WinFormsWebView
         _formFactory = formFactory
     End Sub
 
+    Public Sub New(title As String, width As Integer, height As Integer)
+        Me.New(Function() New Form With {.Text = title, .Width = width, .Height = height, .StartPosition = FormStartPosition.CenterScreen})
+    End Sub
+
     Private Function IsBrowserNavigatingToRedirectUri(uri As Uri) As Boolean
         ' A navigation counts as the redirect when its absolute URI begins with EndUrl.
         Return uri.AbsoluteUri.StartsWith(_options?.EndUrl)
