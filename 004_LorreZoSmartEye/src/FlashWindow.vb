@@ -2,10 +2,10 @@
 ''' Flashes a form's title while it records. The Windows FlashWindowEx call has no Mono
 ''' counterpart, so a timer toggles a marker in the title instead.
 ''' </summary>
-Module FlashWindow
-    Private ReadOnly flashing As New Dictionary(Of Form, Timer)
+Public Class FlashWindow
+    Private Shared ReadOnly flashing As New Dictionary(Of Form, Timer)
 
-    Public Sub Start(form As Form)
+    Public Shared Sub Start(form As Form)
         If flashing.ContainsKey(form) Then Return
         Dim title As String = form.Text
         Dim flashTimer As New Timer With {.Interval = 500, .Tag = title}
@@ -14,11 +14,11 @@ Module FlashWindow
         flashTimer.Start()
     End Sub
 
-    Public Sub [Stop](form As Form)
+    Public Shared Sub [Stop](form As Form)
         Dim flashTimer As Timer = Nothing
         If Not flashing.TryGetValue(form, flashTimer) Then Return
         flashing.Remove(form)
         flashTimer.Dispose()
         form.Text = CStr(flashTimer.Tag)
     End Sub
-End Module
+End Class

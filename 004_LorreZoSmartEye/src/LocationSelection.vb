@@ -87,7 +87,7 @@ Public Class LocationSelection
             End If
 
             'verify that selected location is not read-only
-            For Each loc In LocationList
+            For Each loc As Location In LocationList
                 If loc.LocationID = LocationDropdown.SelectedItem.Value And loc.ReadOnlyAccess Then
                     CustomMessageBoxManager.Show("Your login has 'read-only' access for the selected location.  You must choose a location for which you have write access.", CustomMessageBoxManager.CustomMessageBoxButtons.OK,
                                                  CustomMessageBoxManager.CustomMessageBoxIcons.Exclamation)

@@ -1,4 +1,4 @@
-Imports System.ServiceProcess
+Imports ServiceControllerStatus = System.ServiceProcess.ServiceControllerStatus
 Imports SharedUtility
 
 ''' <summary>

@@ -145,9 +145,9 @@ Partial Class Settings
         '
         Me.RadPageView1.Dock = System.Windows.Forms.DockStyle.Fill
         Me.RadPageView1.Name = "RadPageView1"
-        Me.RadPageView1.Pages.Add(Me.DevicePage)
-        Me.RadPageView1.Pages.Add(Me.ArchivalPage)
-        Me.RadPageView1.Pages.Add(Me.AdvancedPage)
+        Me.RadPageView1.Controls.Add(Me.DevicePage)
+        Me.RadPageView1.Controls.Add(Me.ArchivalPage)
+        Me.RadPageView1.Controls.Add(Me.AdvancedPage)
         '
         'DevicePage
         '
@@ -171,8 +171,7 @@ Partial Class Settings
         Me.DevicesList.Location = New System.Drawing.Point(8, 8)
         Me.DevicesList.Name = "DevicesList"
         Me.DevicesList.Size = New System.Drawing.Size(300, 330)
-        Me.DevicesList.Groups.Add(New Telerik.WinControls.UI.ListViewDataItemGroup("Video capture devices"))
-        Me.DevicesList.Groups.Add(New Telerik.WinControls.UI.ListViewDataItemGroup("Audio capture devices"))
+        Me.DevicesList.Groups.AddRange(New Telerik.WinControls.UI.ListViewDataItemGroup() {New Telerik.WinControls.UI.ListViewDataItemGroup("Video capture devices"), New Telerik.WinControls.UI.ListViewDataItemGroup("Audio capture devices")})
         '
         'PreviewPanel
         '
