@@ -3,6 +3,11 @@
 cd "$(dirname "$0")"
 bash setup.sh || exit 1
 export MONO_IOMAP=all
+# The client's forms need a display: an Xvfb of its own when none is set.
+if [ -z "$DISPLAY" ]; then
+  export DISPLAY=:98
+  [ -e /tmp/.X11-unix/X98 ] || { Xvfb :98 -screen 0 1280x1024x24 >/dev/null 2>&1 & sleep 1; }
+fi
 dotnet build SmartEye.slnx -nologo -v q || exit 1
 out=$(mktemp)
 mono ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe tests/bin/Debug/SmartEye.Tests.dll -parallel none 2>&1 | tee "$out"
