@@ -44,7 +44,7 @@ Partial Class CustomMessageBox
         Me.BottomPanel.Controls.Add(Me.LeftButton)
         Me.BottomPanel.Controls.Add(Me.RightButton)
         Me.BottomPanel.Dock = System.Windows.Forms.DockStyle.Bottom
-        Me.BottomPanel.Location = New System.Drawing.Point(0, 106)
+        Me.BottomPanel.Location = New System.Drawing.Point(0, 136)
         Me.BottomPanel.Name = "BottomPanel"
         Me.BottomPanel.Size = New System.Drawing.Size(400, 48)
         Me.BottomPanel.TabIndex = 0
@@ -69,7 +69,7 @@ Partial Class CustomMessageBox
         '
         Me.SupportPanel.Controls.Add(Me.SupportLabel)
         Me.SupportPanel.Dock = System.Windows.Forms.DockStyle.Bottom
-        Me.SupportPanel.Location = New System.Drawing.Point(0, 82)
+        Me.SupportPanel.Location = New System.Drawing.Point(0, 112)
         Me.SupportPanel.Name = "SupportPanel"
         Me.SupportPanel.Size = New System.Drawing.Size(400, 24)
         Me.SupportPanel.TabIndex = 1
@@ -88,7 +88,7 @@ Partial Class CustomMessageBox
         Me.IconPanel.Dock = System.Windows.Forms.DockStyle.Left
         Me.IconPanel.Location = New System.Drawing.Point(0, 0)
         Me.IconPanel.Name = "IconPanel"
-        Me.IconPanel.Size = New System.Drawing.Size(64, 82)
+        Me.IconPanel.Size = New System.Drawing.Size(64, 112)
         Me.IconPanel.TabIndex = 2
         '
         'IconImage
@@ -106,16 +106,16 @@ Partial Class CustomMessageBox
         Me.MessagePanel.Dock = System.Windows.Forms.DockStyle.Fill
         Me.MessagePanel.Location = New System.Drawing.Point(64, 0)
         Me.MessagePanel.Name = "MessagePanel"
-        Me.MessagePanel.Size = New System.Drawing.Size(336, 82)
+        Me.MessagePanel.Size = New System.Drawing.Size(336, 112)
         Me.MessagePanel.TabIndex = 3
         '
         'MessageLabel
         '
         Me.MessageLabel.AutoSize = False
         Me.MessageLabel.Font = New System.Drawing.Font("Segoe UI", 10.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.MessageLabel.Location = New System.Drawing.Point(4, 12)
+        Me.MessageLabel.Location = New System.Drawing.Point(4, 8)
         Me.MessageLabel.Name = "MessageLabel"
-        Me.MessageLabel.Size = New System.Drawing.Size(316, 60)
+        Me.MessageLabel.Size = New System.Drawing.Size(300, 96)
         Me.MessageLabel.TabIndex = 0
         Me.MessageLabel.Text = "Message"
         '
@@ -123,7 +123,7 @@ Partial Class CustomMessageBox
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(400, 154)
+        Me.ClientSize = New System.Drawing.Size(400, 184)
         Me.ControlBox = False
         Me.Controls.Add(Me.MessagePanel)
         Me.Controls.Add(Me.IconPanel)
