@@ -263,6 +263,27 @@ Namespace Telerik.WinControls.UI
             End Get
         End Property
 
+        Private dragStart As DataGridViewCell
+
+        Protected Overrides Sub OnMouseDown(e As MouseEventArgs)
+            MyBase.OnMouseDown(e)
+            Dim hit = HitTest(e.X, e.Y)
+            dragStart = If(hit.Type = DataGridViewHitTestType.Cell, MyBase.Rows(hit.RowIndex).Cells(hit.ColumnIndex), Nothing)
+        End Sub
+
+        ''' <summary>Dragging with the left button selects the block of cells from the pressed cell to the one under the mouse.</summary>
+        Protected Overrides Sub OnMouseMove(e As MouseEventArgs)
+            MyBase.OnMouseMove(e)
+            Dim hit = HitTest(e.X, e.Y)
+            If dragStart Is Nothing OrElse e.Button <> MouseButtons.Left OrElse hit.Type <> DataGridViewHitTestType.Cell Then Return
+            For Each row As DataGridViewRow In MyBase.Rows
+                For Each cell As DataGridViewCell In row.Cells
+                    cell.Selected = Math.Min(dragStart.RowIndex, hit.RowIndex) <= cell.RowIndex AndAlso cell.RowIndex <= Math.Max(dragStart.RowIndex, hit.RowIndex) AndAlso
+                        Math.Min(dragStart.ColumnIndex, hit.ColumnIndex) <= cell.ColumnIndex AndAlso cell.ColumnIndex <= Math.Max(dragStart.ColumnIndex, hit.ColumnIndex)
+                Next
+            Next
+        End Sub
+
         Protected Overrides Sub OnCellPainting(e As DataGridViewCellPaintingEventArgs)
             MyBase.OnCellPainting(e)
             If e.Handled OrElse e.RowIndex < 0 OrElse e.ColumnIndex < 0 Then Return
