@@ -106,6 +106,13 @@ Public Class ServiceOperations
         Me.Close()
     End Sub
 
+    ' A closed form's handlers would otherwise keep running, and under Mono one that fails stops the
+    ' handlers of the next window from running.
+    Private Sub ServiceOperations_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+        RemoveHandler ServiceStatusChanged, AddressOf OnServiceStatusChanged
+        RemoveHandler StatusUpdated, AddressOf OnClientStatusUpdated
+    End Sub
+
     Private Sub OnServiceStatusChanged()
         ' Both buttons are disabled first and each case enables at most the valid one, so pending
         ' states leave both disabled.
