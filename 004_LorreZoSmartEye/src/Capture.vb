@@ -306,7 +306,7 @@ Public Class Capture
             ' An expired token is recognised only by this exact message text.
             If ex.Message = "Access token expired" Then
                 CustomMessageBoxManager.Show("Your session has expired.  The application will close and you must restart and log in to proceed.", CustomMessageBoxManager.CustomMessageBoxButtons.OK, CustomMessageBoxManager.CustomMessageBoxIcons.Exclamation)
-                Application.Exit()
+                End ' Application.Exit in a modal window ends only that window's loop under Mono
             Else
                 CustomMessageBoxManager.Show("There was an error connecting to the SmartEye API. Please verify that your computer has Internet connectivity before retrying.", CustomMessageBoxManager.CustomMessageBoxButtons.OK, CustomMessageBoxManager.CustomMessageBoxIcons.Critical)
             End If
@@ -433,7 +433,7 @@ Public Class Capture
         Catch ex As Exception
             If ex.Message = "Access token expired" Then
                 CustomMessageBoxManager.Show("Your video was saved successfully, but your session has expired.  The application will close and you must restart and log in to proceed.", CustomMessageBoxManager.CustomMessageBoxButtons.OK, CustomMessageBoxManager.CustomMessageBoxIcons.Exclamation)
-                Application.Exit()
+                End ' Application.Exit in a modal window ends only that window's loop under Mono
             Else
                 CustomMessageBoxManager.Show("An error has occurred.  Error details: " & ex.Message, CustomMessageBoxManager.CustomMessageBoxButtons.OK, CustomMessageBoxManager.CustomMessageBoxIcons.Critical)
             End If

@@ -35,7 +35,7 @@ Public Class LocationSelection
             SetDefaultCursor()
             If ex.Message = "Access token expired" Then
                 CustomMessageBoxManager.Show("Your session has expired.  The application will close and you must restart and log in to proceed.", CustomMessageBoxManager.CustomMessageBoxButtons.OK, CustomMessageBoxManager.CustomMessageBoxIcons.Exclamation)
-                Application.Exit()
+                End ' Application.Exit in a modal window ends only that window's loop under Mono
             Else
                 CustomMessageBoxManager.Show("An error has occurred.  Error details: " & ex.Message, CustomMessageBoxManager.CustomMessageBoxButtons.OK, CustomMessageBoxManager.CustomMessageBoxIcons.Critical)
             End If
