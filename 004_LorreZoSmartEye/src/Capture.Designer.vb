@@ -181,6 +181,7 @@ Partial Class Capture
         Me.DealDataPanel.Location = New System.Drawing.Point(504, 12)
         Me.DealDataPanel.Name = "DealDataPanel"
         Me.DealDataPanel.Size = New System.Drawing.Size(384, 456)
+        Me.DealDataPanel.AutoScroll = True
         Me.DealDataPanel.BackColor = System.Drawing.Color.Transparent
         Me.DealDataPanel.Controls.Add(Me.DealDataTableLayout)
         '
@@ -189,7 +190,8 @@ Partial Class Capture
         Me.DealDataTableLayout.ColumnCount = 2
         Me.DealDataTableLayout.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 40.0!))
         Me.DealDataTableLayout.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 60.0!))
-        Me.DealDataTableLayout.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.DealDataTableLayout.AutoSize = True
+        Me.DealDataTableLayout.Dock = System.Windows.Forms.DockStyle.Top
         Me.DealDataTableLayout.Name = "DealDataTableLayout"
         '
         'Capture
