@@ -6,7 +6,8 @@ export MONO_IOMAP=all
 # The client's forms need a display: an Xvfb of its own when none is set.
 if [ -z "$DISPLAY" ]; then
   export DISPLAY=:98
-  [ -e /tmp/.X11-unix/X98 ] || { Xvfb :98 -screen 0 1280x1024x24 >/dev/null 2>&1 & sleep 1; }
+  Xvfb :98 -screen 0 1280x1024x24 >/dev/null 2>&1 &   # exits at once if :98 already runs
+  sleep 1
 fi
 dotnet build SmartEye.slnx -nologo -v q || exit 1
 out=$(mktemp)
