@@ -71,13 +71,13 @@ Partial Class Settings
         Me.BottomPanel.Location = New System.Drawing.Point(0, 434)
         Me.BottomPanel.Name = "BottomPanel"
         Me.BottomPanel.Padding = New System.Windows.Forms.Padding(8)
-        Me.BottomPanel.Size = New System.Drawing.Size(700, 86)
+        Me.BottomPanel.Size = New System.Drawing.Size(860, 86)
         '
         'BubbleBar1
         '
         Me.BubbleBar1.BackColor = System.Drawing.Color.Transparent
         Me.BubbleBar1.Items.AddRange(New Telerik.WinControls.RadItem() {Me.VideoSettingsButton, Me.AudioSettingsButton, Me.TestSoundButton, Me.SaveButton, Me.CancelButton})
-        Me.BubbleBar1.Location = New System.Drawing.Point(340, 16)
+        Me.BubbleBar1.Location = New System.Drawing.Point(500, 16)
         Me.BubbleBar1.Name = "BubbleBar1"
         Me.BubbleBar1.Size = New System.Drawing.Size(352, 55)
         '
@@ -292,7 +292,7 @@ Partial Class Settings
         '
         Me.ArchiveScheduleGrid.Location = New System.Drawing.Point(8, 52)
         Me.ArchiveScheduleGrid.Name = "ArchiveScheduleGrid"
-        Me.ArchiveScheduleGrid.Size = New System.Drawing.Size(668, 230)
+        Me.ArchiveScheduleGrid.Size = New System.Drawing.Size(844, 230)
         '
         'RadLabel4
         '
@@ -385,7 +385,7 @@ Partial Class Settings
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.BackgroundImage = My.Resources.Resources.background
         Me.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
-        Me.ClientSize = New System.Drawing.Size(700, 520)
+        Me.ClientSize = New System.Drawing.Size(860, 520)
         Me.Controls.Add(Me.RadPageView1)
         Me.Controls.Add(Me.BottomPanel)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
