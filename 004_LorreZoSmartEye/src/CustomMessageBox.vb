@@ -117,6 +117,6 @@ Public Class CustomMessageBox
     End Sub
 
     Private Sub SupportLabel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SupportLabel.Click
-        Process.Start("xdg-open", "http://www.vendor-support.example/support/default.asp")
+        OpenWithShell("http://www.vendor-support.example/support/default.asp")
     End Sub
 End Class

@@ -45,7 +45,7 @@ Public Class Login
     End Sub
 
     Private Sub LinkLabelEmailSupport_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkLabelEmailSupport.LinkClicked
-        Process.Start("xdg-open", """mailto:help@vendor.example?subject=SmartEye login assistance""")
+        OpenWithShell("mailto:help@vendor.example?subject=SmartEye login assistance")
     End Sub
 
     Private Function IsProcessRunning(processName As String) As Boolean

@@ -190,7 +190,7 @@ Public Class Main
     End Sub
 
     Private Sub TransactionSearch_Click(sender As Object, e As EventArgs) Handles TransactionSearch.Click
-        Process.Start("xdg-open", "https://www.transaction-portal.example/Search.aspx")
+        OpenWithShell("https://www.transaction-portal.example/Search.aspx")
     End Sub
 
     Private Sub ArchiveServiceStatus_Click(sender As Object, e As EventArgs) Handles ArchiveServiceStatus.Click

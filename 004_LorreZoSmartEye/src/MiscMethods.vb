@@ -27,4 +27,14 @@ Module MiscMethods
         Return titleString
     End Function
 
+    '**************************** URLs and mailto links open in the desktop's handler ***********
+    ' Mono 6.8 cannot shell-execute a URL, so there the desktop's opener is called directly.
+    Public Sub OpenWithShell(ByVal target As String)
+        If Environment.OSVersion.Platform = PlatformID.Unix Then
+            Process.Start("xdg-open", """" & target & """")
+        Else
+            Process.Start(target)
+        End If
+    End Sub
+
 End Module
