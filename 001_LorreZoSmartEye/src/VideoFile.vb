@@ -139,6 +139,7 @@ Public Class VideoFile
             End If
 
             debugTextWriter.WriteLine("     COMPLETE")
+            ftp.Disconnect() ' Mono: else the connection lives on (its TLS stream is rooted) until a finalizer that can deadlock
 
             debugTextWriter.Write("     Notifying remote server of uploaded file...")
             myResult = myServiceRef.UpdateEntryUploadStatus(LoginID, SystemID, EntryID, Filename, ComputeFileMD5(FileNameAndPath))

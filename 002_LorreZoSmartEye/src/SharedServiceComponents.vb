@@ -308,7 +308,7 @@ Public Class SharedServiceComponents
     Private Shared Function WithinArchiveWindow() As Boolean
         Dim thisWeekday As Integer = DateTime.Now.DayOfWeek
         Dim thisHour As Integer = DateTime.Now.Hour
-        If sharedSettings.ArchivalSchedule(thisWeekday).HourlyArchival(thisHour) = MainForm.ArchivalSettings.ArchivalOptions.NONE Then
+        If sharedSettings.ArchivalSchedule(thisWeekday).HourlyArchival(thisHour) = SharedSettings.HourArchiveTypes.[Nothing] Then
             Return False
         Else
             Return True
@@ -324,13 +324,27 @@ Public Class WCFServerOperations
     ''' Shared across every service instance, so all callers see one list of callback channels.
     ''' </summary>
     Private Shared subscribedClients As ArrayList = New ArrayList()
+    ' One instance serves each session. Mono hands out a new callback proxy on every call, and its
+    ' proxies never Equal anything, even themselves; the session's one holder keeps Contains and Remove working.
+    Private ReadOnly sessionClient As IClientOperations = New SessionClientHolder
+
+    Private Class SessionClientHolder
+        Implements IClientOperations
+        Private ReadOnly channel As IClientOperations = OperationContext.Current.GetCallbackChannel(Of IClientOperations)()
+        Public Sub StatusUpdate(Message As String, MessageDateTime As Date) Implements IClientOperations.StatusUpdate
+            channel.StatusUpdate(Message, MessageDateTime)
+        End Sub
+        Public Sub VideoListChanged(VideoFileCount As Integer) Implements IClientOperations.VideoListChanged
+            channel.VideoListChanged(VideoFileCount)
+        End Sub
+    End Class
 
     Public Sub SubscribeForEvents() Implements IServerOperations.SubscribeForEvents
         'this method is called from the client when attempting to subscribe for change events. We therefore
         'retrieve the client callback channel for the calling client and add it to the list of subscribed
         'client objects held on the server.
 
-        Dim thisClient As IClientOperations = OperationContext.Current.GetCallbackChannel(Of IClientOperations)()
+        Dim thisClient As IClientOperations = sessionClient
 
         'add client to subscribed clients array list
         subscribedClients.Add(thisClient)
@@ -342,7 +356,7 @@ Public Class WCFServerOperations
         'We therefore retrieve the client callback channel for the calling client and remove it from 
         'the list of subscribed client objects held on the server.
 
-        Dim thisClient As IClientOperations = OperationContext.Current.GetCallbackChannel(Of IClientOperations)()
+        Dim thisClient As IClientOperations = sessionClient
 
         'remove client from subscribed clients array list
         subscribedClients.Remove(thisClient)
@@ -355,7 +369,7 @@ Public Class WCFServerOperations
         'server shuts down and is restarted, the connection between it and the client remains intact but the callback
         'channel is broken and must be re-established by the client.
 
-        Dim thisClient As IClientOperations = OperationContext.Current.GetCallbackChannel(Of IClientOperations)()
+        Dim thisClient As IClientOperations = sessionClient
         'if callback client is not present in list of clients awaiting updates, add it back into the list
         If Not subscribedClients.Contains(thisClient) Then subscribedClients.Add(thisClient)
     End Sub
@@ -380,7 +394,7 @@ Public Class WCFServerOperations
         For Each thisClient As IClientOperations In subscribedClients
             Try
                 thisClient.StatusUpdate(Message, DateTime.Now)
-            Catch ex As CommunicationObjectAbortedException
+            Catch ex As Exception When TypeOf ex Is CommunicationObjectAbortedException OrElse TypeOf ex Is ObjectDisposedException ' Mono: a closed channel
                 'this should never happen (because we would have removed any aborted client from the list), but just in case a 'CommunicationObjectAbortedException' 
                 'exception is thrown, we'll remove the client from the list of subscribed clients.
                 disconnectedClients.Add(thisClient)
@@ -405,7 +419,7 @@ Public Class WCFServerOperations
                 ' Sends the count of files still waiting to upload, read from the collection
                 ' after the archival run.
                 thisClient.VideoListChanged(VideoFileCount)
-            Catch ex As CommunicationObjectAbortedException
+            Catch ex As Exception When TypeOf ex Is CommunicationObjectAbortedException OrElse TypeOf ex Is ObjectDisposedException ' Mono: a closed channel
                 'this should never happen (because we would have removed any aborted client from the list), but just in case a 'CommunicationObjectAbortedException' 
                 'exception is thrown, we'll remove the client from the list of subscribed clients.
                 disconnectedClients.Add(thisClient)
