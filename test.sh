@@ -10,6 +10,9 @@ if [ -z "$DISPLAY" ]; then
   sleep 1
 fi
 dotnet build SmartEye.slnx -nologo -v q || exit 1
+# The vendor stand-in (SmartEye API, SmartEyeServer, sign-in, FTPS) for the tests that call it.
+bash stubs/vendor-servers.sh start || exit 1
+trap 'bash stubs/vendor-servers.sh stop' EXIT
 out=$(mktemp)
 mono ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe tests/bin/Debug/SmartEye.Tests.dll -parallel none 2>&1 | tee "$out"
 status=${PIPESTATUS[0]}
