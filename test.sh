@@ -5,16 +5,18 @@ bash setup.sh || exit 1
 export MONO_IOMAP=all
 # The client's forms need a display: an Xvfb of its own when none is set.
 if [ -z "$DISPLAY" ]; then
-  export DISPLAY=:98
-  Xvfb :98 -screen 0 1280x1024x24 >/dev/null 2>&1 &   # exits at once if :98 already runs
+  n=98; while [ -e /tmp/.X$n-lock ]; do n=$((n + 1)); done
+  export DISPLAY=:$n
+  Xvfb :$n -screen 0 1280x1024x24 >/dev/null 2>&1 &
+  xvfb=$!
   sleep 1
 fi
 dotnet build SmartEye.slnx -nologo -v q || exit 1
 # The vendor stand-in (SmartEye API, SmartEyeServer, sign-in, FTPS) for the tests that call it.
 bash stubs/vendor-servers.sh start || exit 1
-trap 'bash stubs/vendor-servers.sh stop' EXIT
+trap 'bash stubs/vendor-servers.sh stop; [ -n "$xvfb" ] && kill $xvfb' EXIT
 out=$(mktemp)
-mono ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe tests/bin/Debug/SmartEye.Tests.dll -parallel none 2>&1 | tee "$out"
+timeout 1800 mono ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe tests/bin/Debug/SmartEye.Tests.dll -parallel none 2>&1 | tee "$out"
 status=${PIPESTATUS[0]}
 summary=$(grep -Eo 'Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+, Skipped: [0-9]+' "$out" | tail -n 1)
 rm -f "$out"
