@@ -782,7 +782,7 @@ Namespace API
         ''' through the same channel and contract.
         ''' </summary>
         Public Function AuthenticateLogin(ByVal AccessToken As String) As Integer Implements ISmartEyeAPI.AuthenticateLogin
-            Return MyBase.Channel.AuthenticateLogin(AccessToken)
+            Return WithoutSynchronizationContext(Function() MyBase.Channel.AuthenticateLogin(AccessToken))
         End Function
         
         Public Function AuthenticateLoginAsync(ByVal AccessToken As String) As System.Threading.Tasks.Task(Of Integer) Implements ISmartEyeAPI.AuthenticateLoginAsync
@@ -790,7 +790,7 @@ Namespace API
         End Function
         
         Public Function CreateEntry(ByVal AccessToken As String, ByVal CurrentLocation As Location, ByVal SystemID As String, ByVal ClientVersion As String, ByVal VideoDeviceUsed As String, ByVal AudioDeviceUsed As String) As Entry Implements ISmartEyeAPI.CreateEntry
-            Return MyBase.Channel.CreateEntry(AccessToken, CurrentLocation, SystemID, ClientVersion, VideoDeviceUsed, AudioDeviceUsed)
+            Return WithoutSynchronizationContext(Function() MyBase.Channel.CreateEntry(AccessToken, CurrentLocation, SystemID, ClientVersion, VideoDeviceUsed, AudioDeviceUsed))
         End Function
         
         Public Function CreateEntryAsync(ByVal AccessToken As String, ByVal CurrentLocation As Location, ByVal SystemID As String, ByVal ClientVersion As String, ByVal VideoDeviceUsed As String, ByVal AudioDeviceUsed As String) As System.Threading.Tasks.Task(Of Entry) Implements ISmartEyeAPI.CreateEntryAsync
@@ -798,7 +798,7 @@ Namespace API
         End Function
         
         Public Function GetLocations(ByVal AccessToken As String) As System.Collections.Generic.List(Of Location) Implements ISmartEyeAPI.GetLocations
-            Return MyBase.Channel.GetLocations(AccessToken)
+            Return WithoutSynchronizationContext(Function() MyBase.Channel.GetLocations(AccessToken))
         End Function
         
         Public Function GetLocationsAsync(ByVal AccessToken As String) As System.Threading.Tasks.Task(Of System.Collections.Generic.List(Of Location)) Implements ISmartEyeAPI.GetLocationsAsync
@@ -808,7 +808,7 @@ Namespace API
         Public Function GetLocationDataFields( _
                     ByVal AccessToken As String,  _
                     ByVal CurrentLocation As Location) As System.Collections.Generic.List(Of DataField) Implements ISmartEyeAPI.GetLocationDataFields
-            Return MyBase.Channel.GetLocationDataFields(AccessToken, CurrentLocation)
+            Return WithoutSynchronizationContext(Function() MyBase.Channel.GetLocationDataFields(AccessToken, CurrentLocation))
         End Function
         
         Public Function GetLocationDataFieldsAsync( _
@@ -818,7 +818,10 @@ Namespace API
         End Function
         
         Public Sub UpdateEntryData(ByVal AccessToken As String, ByVal UpdatedEntry As Entry) Implements ISmartEyeAPI.UpdateEntryData
-            MyBase.Channel.UpdateEntryData(AccessToken, UpdatedEntry)
+            WithoutSynchronizationContext(Function()
+                                              MyBase.Channel.UpdateEntryData(AccessToken, UpdatedEntry)
+                                              Return True
+                                          End Function)
         End Sub
         
         Public Function UpdateEntryDataAsync(ByVal AccessToken As String, ByVal UpdatedEntry As Entry) As System.Threading.Tasks.Task Implements ISmartEyeAPI.UpdateEntryDataAsync
@@ -830,7 +833,7 @@ Namespace API
         ''' AccessToken string.
         ''' </summary>
         Public Function GetEntryUploadStatus(ByVal LoginID As Integer, ByVal SystemID As String, ByVal EntryID As String) As UploadStatus Implements ISmartEyeAPI.GetEntryUploadStatus
-            Return MyBase.Channel.GetEntryUploadStatus(LoginID, SystemID, EntryID)
+            Return WithoutSynchronizationContext(Function() MyBase.Channel.GetEntryUploadStatus(LoginID, SystemID, EntryID))
         End Function
         
         Public Function GetEntryUploadStatusAsync(ByVal LoginID As Integer, ByVal SystemID As String, ByVal EntryID As String) As System.Threading.Tasks.Task(Of UploadStatus) Implements ISmartEyeAPI.GetEntryUploadStatusAsync
@@ -838,7 +841,7 @@ Namespace API
         End Function
         
         Public Function UpdateEntryUploadStatus(ByVal LoginID As Integer, ByVal SystemID As String, ByVal EntryID As String, ByVal ClientFileName As String, ByVal FileMD5 As String) As UploadStatus Implements ISmartEyeAPI.UpdateEntryUploadStatus
-            Return MyBase.Channel.UpdateEntryUploadStatus(LoginID, SystemID, EntryID, ClientFileName, FileMD5)
+            Return WithoutSynchronizationContext(Function() MyBase.Channel.UpdateEntryUploadStatus(LoginID, SystemID, EntryID, ClientFileName, FileMD5))
         End Function
         
         Public Function UpdateEntryUploadStatusAsync(ByVal LoginID As Integer, ByVal SystemID As String, ByVal EntryID As String, ByVal ClientFileName As String, ByVal FileMD5 As String) As System.Threading.Tasks.Task(Of UploadStatus) Implements ISmartEyeAPI.UpdateEntryUploadStatusAsync
@@ -854,7 +857,7 @@ Namespace API
                     ByVal LocationID As Integer,  _
                     ByVal StartDate As Date,  _
                     ByVal EndDate As Date) As System.Data.DataTable Implements ISmartEyeAPI.GetEntriesForArchival
-            Return MyBase.Channel.GetEntriesForArchival(LoginToken, LocationID, StartDate, EndDate)
+            Return WithoutSynchronizationContext(Function() MyBase.Channel.GetEntriesForArchival(LoginToken, LocationID, StartDate, EndDate))
         End Function
         
         Public Function GetEntriesForArchivalAsync( _
@@ -863,6 +866,20 @@ Namespace API
                     ByVal StartDate As Date,  _
                     ByVal EndDate As Date) As System.Threading.Tasks.Task(Of System.Data.DataTable) Implements ISmartEyeAPI.GetEntriesForArchivalAsync
             Return MyBase.Channel.GetEntriesForArchivalAsync(LoginToken, LocationID, StartDate, EndDate)
+        End Function
+        
+        ''' <summary>
+        ''' Under Mono a blocking call over HTTP made with a window's SynchronizationContext in place
+        ''' can hang until the timeout, so each one runs with none; the caller's is put back after.
+        ''' </summary>
+        Private Function WithoutSynchronizationContext(Of T)(ByVal operation As System.Func(Of T)) As T
+            Dim callerContext As System.Threading.SynchronizationContext = System.Threading.SynchronizationContext.Current
+            System.Threading.SynchronizationContext.SetSynchronizationContext(Nothing)
+            Try
+                Return operation()
+            Finally
+                System.Threading.SynchronizationContext.SetSynchronizationContext(callerContext)
+            End Try
         End Function
     End Class
 End Namespace
