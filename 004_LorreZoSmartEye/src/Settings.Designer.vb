@@ -157,8 +157,6 @@ Partial Class Settings
         Me.DevicePage.Controls.Add(Me.LeftLevelBar)
         Me.DevicePage.Controls.Add(Me.RadLabel2)
         Me.DevicePage.Controls.Add(Me.RightLevelBar)
-        Me.DevicePage.Controls.Add(Me.ErrorImage)
-        Me.DevicePage.Controls.Add(Me.ErrorLabel)
         Me.DevicePage.Controls.Add(Me.RadLabel6)
         Me.DevicePage.Controls.Add(Me.AudioInputLevel)
         Me.DevicePage.Controls.Add(Me.RadLabel8)
@@ -179,6 +177,8 @@ Partial Class Settings
         Me.PreviewPanel.Name = "PreviewPanel"
         Me.PreviewPanel.Size = New System.Drawing.Size(320, 240)
         Me.PreviewPanel.BackColor = System.Drawing.Color.Black
+        Me.PreviewPanel.Controls.Add(Me.ErrorImage)
+        Me.PreviewPanel.Controls.Add(Me.ErrorLabel)
         '
         'RadLabel1
         '
@@ -214,7 +214,7 @@ Partial Class Settings
         '
         'ErrorImage
         '
-        Me.ErrorImage.Location = New System.Drawing.Point(320, 306)
+        Me.ErrorImage.Location = New System.Drawing.Point(12, 110)
         Me.ErrorImage.Name = "ErrorImage"
         Me.ErrorImage.Size = New System.Drawing.Size(20, 20)
         Me.ErrorImage.Image = My.Resources.Resources._error
@@ -226,9 +226,10 @@ Partial Class Settings
         Me.ErrorLabel.AutoSize = False
         Me.ErrorLabel.BackColor = System.Drawing.Color.Transparent
         Me.ErrorLabel.Font = New System.Drawing.Font("Segoe UI", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.ErrorLabel.Location = New System.Drawing.Point(344, 306)
+        Me.ErrorLabel.Location = New System.Drawing.Point(36, 110)
         Me.ErrorLabel.Name = "ErrorLabel"
-        Me.ErrorLabel.Size = New System.Drawing.Size(300, 21)
+        Me.ErrorLabel.ForeColor = System.Drawing.Color.White
+        Me.ErrorLabel.Size = New System.Drawing.Size(276, 21)
         Me.ErrorLabel.Text = "Choose a video and an audio device."
         Me.ErrorLabel.Visible = False
         '
