@@ -16,7 +16,7 @@ dotnet build SmartEye.slnx -nologo -v q || exit 1
 bash stubs/vendor-servers.sh start || exit 1
 trap 'bash stubs/vendor-servers.sh stop; [ -n "$xvfb" ] && kill $xvfb' EXIT
 out=$(mktemp)
-timeout 1800 mono ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe tests/bin/Debug/SmartEye.Tests.dll -parallel none 2>&1 | tee "$out"
+timeout 1800 mono ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe tests/bin/Debug/SmartEye.Tests.exe -parallel none 2>&1 | tee "$out"
 status=${PIPESTATUS[0]}
 summary=$(grep -Eo 'Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+, Skipped: [0-9]+' "$out" | tail -n 1)
 rm -f "$out"

@@ -66,6 +66,26 @@ Public Class ArchiveServiceTests
     End Sub
 
     <Fact>
+    Public Sub ArchivalLeavesARecordingThatAnotherProcessIsWriting()
+        Dim recording = AddRecording(20000)
+        Dim fileName As String = SharedUtility.VideoStorageFolder & recording.Filename
+        Dim recorder = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "SmartEye.Tests.exe") & """ """ & fileName & """") With {.UseShellExecute = False, .RedirectStandardInput = True, .RedirectStandardOutput = True})
+        Try
+            Assert.Equal("recording", recorder.StandardOutput.ReadLine())
+
+            Assert.True(SharedUtility.LoadVideoFileCollection(True).PerformArchival(settings, log))
+            Assert.Contains("Local file is currently open in another process - aborting archival!", log.ToString())
+            Assert.Equal(UploadStatus.NoUploadReceived, New SmartEyeAPIClient().GetEntryUploadStatus(recording.LoginID, settings.SystemID, recording.EntryID))
+            Assert.False(Directory.Exists(If(Environment.GetEnvironmentVariable("VENDOR_STATE"), "/tmp/vendor-servers") & "/received/" & recording.EntryID))
+            Assert.True(File.Exists(fileName))
+            Assert.Single(SharedUtility.LoadVideoFileCollection(True).VideoFiles)
+        Finally
+            recorder.StandardInput.Close()
+            recorder.WaitForExit()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ThrottledHourUploadsAtTheChosenRate()
         AddRecording(20000)
         ScheduleToday(SharedSettings.HourArchiveTypes.GoodQuality)

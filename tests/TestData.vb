@@ -19,3 +19,18 @@ Public Class TemporaryBasePath
         Directory.Delete(Folder, True)
     End Sub
 End Class
+
+''' <summary>
+''' Run as a process of its own (mono SmartEye.Tests.exe FILE), this records to FILE through the
+''' capture device as Capture does, until its standard input closes: a recording another process
+''' still writes.
+''' </summary>
+Public Module RecordingProcess
+    Public Sub Main(arguments() As String)
+        Using grabber As New VidGrab.VideoGrabber With {.RecordingFileName = arguments(0)}
+            grabber.StartRecording()
+            Console.WriteLine("recording")
+            Console.In.ReadToEnd()
+        End Using
+    End Sub
+End Module

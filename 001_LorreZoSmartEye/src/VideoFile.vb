@@ -47,6 +47,7 @@ Public Class VideoFile
             Dim fileLocked As Boolean
             Try
                 Using stream = New FileStream(FileNameAndPath, FileMode.Open, FileAccess.ReadWrite, FileShare.None)
+                    stream.Lock(0, Long.MaxValue) ' Mono does not enforce FileShare between processes; a recorder's lock it does
                     fileLocked = False
                 End Using
             Catch ex As Exception

@@ -2,9 +2,11 @@
 ' Capture and Settings forms (the devices are hardware this machine lacks). It has only the members
 ' the client calls. Devices, audio input lines and compressors come from the environment variable
 ' VIDGRAB_DEVICES: entries separated by ";", each video=NAME, audio=NAME:LINE,LINE,
-' videocompressor=NAME or audiocompressor=NAME (keys may repeat; an empty value lists nothing).
-' The preview paints a moving test picture and raises audio peaks; a recording is a real file that
-' grows while it records. The licence string is kept as given; nothing checks it.
+' videocompressor=NAME or audiocompressor=NAME (keys may repeat; an empty value lists nothing);
+' darkvideo=NAME is a video device that gives no picture and silentaudio=NAME:LINE,LINE an audio
+' device that gives no sound. The preview paints a moving test picture and raises audio peaks; a
+' recording is a real file that grows while it records, locked (FileStream.Lock) until it stops,
+' as the SDK keeps it to itself. The licence string is kept as given; nothing checks it.
 Imports System.Drawing
 Imports System.IO
 Imports System.Text.RegularExpressions
@@ -81,6 +83,7 @@ Public Class VideoGrabber
 
     Private ReadOnly videoDeviceNames, audioDeviceNames, videoCompressorNames, audioCompressorNames As New List(Of String)
     Private ReadOnly audioInputLines As New List(Of String())
+    Private ReadOnly darkVideoDevices, silentAudioDevices As New List(Of String)
     Private WithEvents frameTimer As New Timer With {.Interval = 100}
     Private WithEvents previewStartTimer As New Timer With {.Interval = 100}
     Private previewing, recordingPaused As Boolean
@@ -150,11 +153,13 @@ Public Class VideoGrabber
             If keyValue.Length < 2 OrElse keyValue(1).Trim() = "" Then Continue For
             Select Case keyValue(0).Trim().ToLower()
                 Case "video" : videoDeviceNames.Add(keyValue(1).Trim())
+                Case "darkvideo" : videoDeviceNames.Add(keyValue(1).Trim()) : darkVideoDevices.Add(keyValue(1).Trim())
                 Case "videocompressor" : videoCompressorNames.Add(keyValue(1).Trim())
                 Case "audiocompressor" : audioCompressorNames.Add(keyValue(1).Trim())
-                Case "audio"
+                Case "audio", "silentaudio"
                     Dim nameLines() As String = keyValue(1).Split(":"c)
                     audioDeviceNames.Add(nameLines(0).Trim())
+                    If keyValue(0).Trim().ToLower() = "silentaudio" Then silentAudioDevices.Add(nameLines(0).Trim())
                     audioInputLines.Add(If(nameLines.Length > 1, Array.ConvertAll(nameLines(1).Split(","c), Function(line) line.Trim()), New String() {}))
             End Select
         Next
@@ -254,7 +259,7 @@ Public Class VideoGrabber
     End Function
 
     Public Function IsVideoSignalDetected(onlyIfPreviewing As Boolean, sample As Boolean, minRed As Integer, minGreen As Integer, minBlue As Integer, anyColour As Boolean) As Boolean
-        Return selectedVideoDevice >= 0
+        Return selectedVideoDevice >= 0 AndAlso Not darkVideoDevices.Contains(VideoDeviceName)
     End Function
 
     Public Function IsDialogAvailable(dialog As TDialog) As Boolean
@@ -286,6 +291,7 @@ Public Class VideoGrabber
     ''' <summary>Writes a header naming the devices and compression, then a block per frame.</summary>
     Public Sub StartRecording()
         recordingFile = New FileStream(RecordingFileName, FileMode.Create, FileAccess.Write)
+        recordingFile.Lock(0, Long.MaxValue)
         Dim header() As Byte = System.Text.Encoding.UTF8.GetBytes(String.Format("VidGrab stand-in recording {0} {1}x{2} video={3} audio={4} line={5} videocompressor={6} audiocompressor={7}{8}",
             RecordingMethod, VideoWidth, VideoHeight, VideoDeviceName, AudioDeviceName, AudioInput, VideoCompressor, AudioCompressor, vbLf))
         recordingFile.Write(header, 0, header.Length)
@@ -323,8 +329,9 @@ Public Class VideoGrabber
         frameNumber += 1
         Invalidate()
         If AudioPeakEvent Then
-            Dim level As Double = If(selectedAudioDevice >= 0, 40 + 30 * Math.Sin(frameNumber / 3), 0)
-            RaiseEvent OnAudioPeak(Me, New TOnAudioPeakEventArgs(level, If(selectedAudioDevice >= 0, 80 - level, 0)))
+            Dim sounding As Boolean = selectedAudioDevice >= 0 AndAlso Not silentAudioDevices.Contains(AudioDeviceName)
+            Dim level As Double = If(sounding, 40 + 30 * Math.Sin(frameNumber / 3), 0)
+            RaiseEvent OnAudioPeak(Me, New TOnAudioPeakEventArgs(level, If(sounding, 80 - level, 0)))
         End If
         If recordingFile IsNot Nothing AndAlso Not recordingPaused Then
             Dim block(4095) As Byte
@@ -340,7 +347,7 @@ Public Class VideoGrabber
     Protected Overrides Sub OnPaint(e As PaintEventArgs)
         Dim g As Graphics = e.Graphics
         g.Clear(Color.Black)
-        If Not previewing OrElse selectedVideoDevice < 0 OrElse Width = 0 Then Return
+        If Not previewing OrElse Not IsVideoSignalDetected(True, False, 0, 0, 0, True) OrElse Width = 0 Then Return
         If VideoProcessing_Rotation = TVideoRotation.VideoRotation180 Then
             g.TranslateTransform(Width, Height)
             g.RotateTransform(180)
