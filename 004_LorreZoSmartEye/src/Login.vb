@@ -55,11 +55,26 @@ Public Class Login
         For Each theprocess In processlist
             ' The current process is excluded by Id so that this copy is not counted as its own
             ' duplicate. Upper-casing both sides makes the name match case-insensitive.
-            If theprocess.Id <> currentProcessId And (theprocess.ProcessName.ToUpper = processName.ToUpper Or theprocess.ProcessName.ToUpper + ".EXE" = processName.ToUpper + ".EXE") Then
+            If theprocess.Id <> currentProcessId And (ProgramName(theprocess).ToUpper = processName.ToUpper Or ProgramName(theprocess).ToUpper + ".EXE" = processName.ToUpper + ".EXE") Then
                 Return True
             End If
         Next
         Return False
+    End Function
+
+    ''' <summary>
+    ''' Under Mono every managed program's ProcessName is the runtime's ("mono-sgen"), so on Unix a
+    ''' process of that runtime is named by the program it runs: the first argument after the
+    ''' runtime's options in /proc/ID/cmdline.
+    ''' </summary>
+    Private Function ProgramName(theprocess As Process) As String
+        If Environment.OSVersion.Platform <> PlatformID.Unix OrElse theprocess.ProcessName <> Process.GetCurrentProcess().ProcessName Then Return theprocess.ProcessName
+        Try
+            Dim program As String = IO.File.ReadAllText("/proc/" & theprocess.Id & "/cmdline").Split(ChrW(0)).Skip(1).FirstOrDefault(Function(argument) Not argument.StartsWith("-"))
+            Return If(IO.Path.GetFileNameWithoutExtension(program), theprocess.ProcessName)
+        Catch ex As Exception
+            Return theprocess.ProcessName
+        End Try
     End Function
 
     Private Sub PictureBox1_Click(sender As Object, e As EventArgs) Handles PictureBox1.Click
