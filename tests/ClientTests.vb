@@ -108,6 +108,30 @@ Public Class ClientTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub ApiCallsFromAWindowNeitherHangNorLoseItsSynchronizationContext()
+        Dim failures As New List(Of String)
+        Using form As New Form
+            AddHandler form.Shown, Sub()
+                                       Dim windowContext As Threading.SynchronizationContext = Threading.SynchronizationContext.Current
+                                       For attempt As Integer = 1 To 40
+                                           Dim api As New SmartEyeAPIClient
+                                           api.InnerChannel.OperationTimeout = TimeSpan.FromSeconds(3)
+                                           Try
+                                               api.GetEntryUploadStatus(attempt, "SYSTEM", "none")
+                                           Catch ex As Exception
+                                               failures.Add(ex.GetType().Name & ": " & ex.Message)
+                                           End Try
+                                           api.Abort()
+                                           If Threading.SynchronizationContext.Current IsNot windowContext Then failures.Add("context lost")
+                                       Next
+                                       form.Close()
+                                   End Sub
+            Application.Run(form)
+        End Using
+        Assert.Empty(failures)
+    End Sub
+
     ' J3
     <Fact>
     Public Sub LocationSelectionFiltersByOrganizationPreselectsTheLastChoiceAndRefusesReadOnly()
@@ -241,6 +265,22 @@ Public Class ClientTests
         Assert.Equal(9, reloaded.BandwidthThrottlingIndex)
         Assert.Equal(SharedSettings.HourArchiveTypes.FullQuality, reloaded.ArchivalSchedule(1).HourlyArchival(5))
         Assert.Equal(SharedSettings.HourArchiveTypes.[Nothing], reloaded.ArchivalSchedule(2).HourlyArchival(0))
+    End Sub
+
+    <Fact>
+    Public Sub SettingsStartsThePreviewWhenACameraAndThenAMicrophoneAreChosen()
+        Environment.SetEnvironmentVariable("VIDGRAB_DEVICES", "video=Cam Alpha;audio=Mic Solo:Mono")
+        Try
+            Using settings As New Settings
+                CallPrivate(settings, "Settings_Shown", Nothing, EventArgs.Empty)
+                For Each device In settings.DevicesList.Items.ToArray()
+                    Assert.Null(Answering(True, Sub() CallPrivate(settings, "DevicesList_ItemMouseClick", Nothing, New ListViewItemEventArgs(device))))
+                Next
+                Assert.IsType(Of VidGrab.VideoGrabber)(settings.PreviewPanel.Controls(settings.PreviewPanel.Controls.Count - 1))
+            End Using
+        Finally
+            Environment.SetEnvironmentVariable("VIDGRAB_DEVICES", Nothing)
+        End Try
     End Sub
 
     <Fact>
