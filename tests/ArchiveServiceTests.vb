@@ -69,10 +69,8 @@ Public Class ArchiveServiceTests
     Public Sub ArchivalLeavesARecordingThatAnotherProcessIsWriting()
         Dim recording = AddRecording(20000)
         Dim fileName As String = SharedUtility.VideoStorageFolder & recording.Filename
-        Dim recorder = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "SmartEye.Tests.exe") & """ """ & fileName & """") With {.UseShellExecute = False, .RedirectStandardInput = True, .RedirectStandardOutput = True})
+        Dim recorder As Process = RecordingProcess.Start(fileName)
         Try
-            Assert.Equal("recording", recorder.StandardOutput.ReadLine())
-
             Assert.True(SharedUtility.LoadVideoFileCollection(True).PerformArchival(settings, log))
             Assert.Contains("Local file is currently open in another process - aborting archival!", log.ToString())
             Assert.Equal(UploadStatus.NoUploadReceived, New SmartEyeAPIClient().GetEntryUploadStatus(recording.LoginID, settings.SystemID, recording.EntryID))

@@ -132,6 +132,20 @@ Public Class ClientTests
         Assert.Empty(failures)
     End Sub
 
+    <Fact>
+    Public Sub SecondInstanceCheckFindsAnotherProgramOfTheRuntimeByName()
+        Using login As New Login
+            Assert.False(CBool(CallPrivate(login, "IsProcessRunning", "SmartEye.Tests")))
+            Dim other As Process = RecordingProcess.Start(basePath.Folder & "other.wmv")
+            Try
+                Assert.True(CBool(CallPrivate(login, "IsProcessRunning", "SmartEye.Tests")))
+            Finally
+                other.StandardInput.Close()
+                other.WaitForExit()
+            End Try
+        End Using
+    End Sub
+
     ' J3
     <Fact>
     Public Sub LocationSelectionFiltersByOrganizationPreselectsTheLastChoiceAndRefusesReadOnly()

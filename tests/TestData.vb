@@ -33,4 +33,11 @@ Public Module RecordingProcess
             Console.In.ReadToEnd()
         End Using
     End Sub
+
+    ''' <summary>Starts such a process and returns once it records; closing its input ends it.</summary>
+    Public Function Start(fileName As String) As Process
+        Dim recorder = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "SmartEye.Tests.exe") & """ """ & fileName & """") With {.UseShellExecute = False, .RedirectStandardInput = True, .RedirectStandardOutput = True})
+        Xunit.Assert.Equal("recording", recorder.StandardOutput.ReadLine())
+        Return recorder
+    End Function
 End Module

@@ -63,17 +63,19 @@ Public Class Login
     End Function
 
     ''' <summary>
-    ''' Under Mono every managed program's ProcessName is the runtime's ("mono-sgen"), so on Unix a
-    ''' process of that runtime is named by the program it runs: the first argument after the
-    ''' runtime's options in /proc/ID/cmdline.
+    ''' Under Mono every other managed program's ProcessName is the runtime's ("mono-sgen", this
+    ''' process's main module), so on Unix a process of that runtime is named by the program it runs:
+    ''' the first argument after the runtime's options in /proc/ID/cmdline. A process that has ended
+    ''' meanwhile has no name.
     ''' </summary>
     Private Function ProgramName(theprocess As Process) As String
-        If Environment.OSVersion.Platform <> PlatformID.Unix OrElse theprocess.ProcessName <> Process.GetCurrentProcess().ProcessName Then Return theprocess.ProcessName
+        If Environment.OSVersion.Platform <> PlatformID.Unix Then Return theprocess.ProcessName
         Try
+            If theprocess.ProcessName <> IO.Path.GetFileNameWithoutExtension(Process.GetCurrentProcess().MainModule.FileName) Then Return theprocess.ProcessName
             Dim program As String = IO.File.ReadAllText("/proc/" & theprocess.Id & "/cmdline").Split(ChrW(0)).Skip(1).FirstOrDefault(Function(argument) Not argument.StartsWith("-"))
-            Return If(IO.Path.GetFileNameWithoutExtension(program), theprocess.ProcessName)
+            Return If(IO.Path.GetFileNameWithoutExtension(program), "")
         Catch ex As Exception
-            Return theprocess.ProcessName
+            Return ""
         End Try
     End Function
 
