@@ -53,9 +53,10 @@ Public Class Login
         ' Ensure that we don't detect the current process as a duplicate
         Dim currentProcessId As Integer = Process.GetCurrentProcess().Id
         For Each theprocess In processlist
+            Dim theprocessName As String = ProgramName(theprocess)
             ' The current process is excluded by Id so that this copy is not counted as its own
             ' duplicate. Upper-casing both sides makes the name match case-insensitive.
-            If theprocess.Id <> currentProcessId And (ProgramName(theprocess).ToUpper = processName.ToUpper Or ProgramName(theprocess).ToUpper + ".EXE" = processName.ToUpper + ".EXE") Then
+            If theprocess.Id <> currentProcessId And (theprocessName.ToUpper = processName.ToUpper Or theprocessName.ToUpper + ".EXE" = processName.ToUpper + ".EXE") Then
                 Return True
             End If
         Next
