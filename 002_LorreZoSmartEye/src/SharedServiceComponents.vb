@@ -19,7 +19,7 @@ Public Class SharedServiceComponents
 
     Public Shared currentStatus As ArchivalStatus = ArchivalStatus.Idle
 
-    Public Shared logFileStream As StreamWriter
+    Public Shared logFileStream As TextWriter
     Public Shared startupComplete As Boolean = False
     Public Shared sharedSettings As SharedSettings
     Public Shared statusTimer As Timer
@@ -31,6 +31,9 @@ Public Class SharedServiceComponents
     ''' that moment passes.
     ''' </summary>
     Public Shared archiveTimerRestartTime As DateTime
+    ' Held by a settings change, and by an archive tick until it has set Uploading or left, so
+    ' neither acts on Idle while the other is between its check and its change.
+    Private Shared ReadOnly archivalLock As New Object
 
     Public Shared Sub CreateLogFile()
         ' BasePath is joined directly to "logs", so it must end with a path separator.
@@ -40,13 +43,15 @@ Public Class SharedServiceComponents
         ' The name parts are not zero-padded, so names do not sort by time as text. For
         ' example, month 10 sorts before month 9. File.CreateText overwrites any file of the
         ' same name.
-        logFileStream = File.CreateText(
+        Dim logFile As StreamWriter = File.CreateText(
                 SharedSettings.BasePath & "logs\" & DateTime.Now.Year.ToString() & "-" & DateTime.Now.Month.ToString() &
                 "-" & DateTime.Now.Day.ToString() & "-" & DateTime.Now.Hour.ToString() & "-" & DateTime.Now.Minute.ToString() &
                 "-" & DateTime.Now.Second.ToString() & "-" & DateTime.Now.Millisecond.ToString() & ".log")
         ' Each line reaches disk as it is written, so the log stays complete if the service
         ' stops without closing the stream.
-        logFileStream.AutoFlush = True
+        logFile.AutoFlush = True
+        ' The status timer, the archive timer and service calls write from their own threads.
+        logFileStream = TextWriter.Synchronized(logFile)
         logFileStream.WriteLine("SmartEye Archive Service - version " & My.Application.Info.Version.Major.ToString() & "." &
                                 My.Application.Info.Version.Minor.ToString() & "." & My.Application.Info.Version.Build.ToString() & "." &
                                 My.Application.Info.Version.MinorRevision.ToString())
@@ -83,9 +88,11 @@ Public Class SharedServiceComponents
         ' A settings change is applied only while Idle. During any other status it is not
         ' applied, and the old timers and settings stay in use until a call arrives while
         ' idle.
-        If currentStatus = ArchivalStatus.Idle Then
-            OnSettingsChangeReceived_INTERNAL()
-        End If
+        SyncLock archivalLock
+            If currentStatus = ArchivalStatus.Idle Then
+                OnSettingsChangeReceived_INTERNAL()
+            End If
+        End SyncLock
     End Sub
 
     Private Shared Sub OnSettingsChangeReceived_INTERNAL()
@@ -183,55 +190,57 @@ Public Class SharedServiceComponents
     ''' </summary>
     Private Shared Sub archiveTimer_Elapsed(sender As Object, e As ElapsedEventArgs)
         Try
-            InsertLogText("", True)
-            InsertLogText("archiveTimer_Elapsed - startup complete flag: " & startupComplete.ToString(), True)
+            SyncLock archivalLock
+                InsertLogText("", True)
+                InsertLogText("archiveTimer_Elapsed - startup complete flag: " & startupComplete.ToString(), True)
 
-            'no archival if startup is not complete
-            If startupComplete = False Then
-                InsertLogText("archiveTimer_Elapsed - service startup not complete, exiting.", True)
-                Return
-            End If
+                'no archival if startup is not complete
+                If startupComplete = False Then
+                    InsertLogText("archiveTimer_Elapsed - service startup not complete, exiting.", True)
+                    Return
+                End If
 
-            'no archival if current time is before archive timer restart time
-            If DateTime.Now.CompareTo(archiveTimerRestartTime) < 0 Then
-                InsertLogText("archiveTimer_Elapsed - archive timer restart time has not passed, exiting.", True)
-                ' Keeps the timer polling every 30 seconds until the restart time passes.
-                archiveTimer.Enabled = True
-                Exit Sub
-            End If
+                'no archival if current time is before archive timer restart time
+                If DateTime.Now.CompareTo(archiveTimerRestartTime) < 0 Then
+                    InsertLogText("archiveTimer_Elapsed - archive timer restart time has not passed, exiting.", True)
+                    ' Keeps the timer polling every 30 seconds until the restart time passes.
+                    archiveTimer.Enabled = True
+                    Exit Sub
+                End If
 
-            InsertLogText("archiveTimer_Elapsed - current archival status: " & currentStatus.ToString(), True)
-            'if a video archival process is currently happening, exit
-            If currentStatus <> ArchivalStatus.Idle Then
-                InsertLogText("archiveTimer_Elapsed - status is not IDLE, exiting.", True)
-                Exit Sub
-            End If
+                InsertLogText("archiveTimer_Elapsed - current archival status: " & currentStatus.ToString(), True)
+                'if a video archival process is currently happening, exit
+                If currentStatus <> ArchivalStatus.Idle Then
+                    InsertLogText("archiveTimer_Elapsed - status is not IDLE, exiting.", True)
+                    Exit Sub
+                End If
 
-            InsertLogText("archiveTimer_Elapsed - opening video file collection...", True)
-            'retrieve the video file collection (or create a new collection)
-            videoFileCollection = SharedUtility.LoadVideoFileCollection(True)
-            InsertLogText("archiveTimer_Elapsed - video file collection count: " & videoFileCollection.VideoFiles.Count.ToString(), True)
+                InsertLogText("archiveTimer_Elapsed - opening video file collection...", True)
+                'retrieve the video file collection (or create a new collection)
+                videoFileCollection = SharedUtility.LoadVideoFileCollection(True)
+                InsertLogText("archiveTimer_Elapsed - video file collection count: " & videoFileCollection.VideoFiles.Count.ToString(), True)
 
-            'if the video file collection contains no entries, exit
-            If videoFileCollection.VideoFiles.Count <= 0 Then
-                InsertLogText("archiveTimer_Elapsed - no videos to upload, exiting.", True)
-                Exit Sub
-            End If
+                'if the video file collection contains no entries, exit
+                If videoFileCollection.VideoFiles.Count <= 0 Then
+                    InsertLogText("archiveTimer_Elapsed - no videos to upload, exiting.", True)
+                    Exit Sub
+                End If
 
-            'get the withinArchiveWindow flag
-            Dim isWithinArchiveWindow As Boolean = SharedServiceComponents.WithinArchiveWindow()
-            InsertLogText("archiveTimer_Elapsed - within archive window flag: " & isWithinArchiveWindow.ToString(), True)
+                'get the withinArchiveWindow flag
+                Dim isWithinArchiveWindow As Boolean = SharedServiceComponents.WithinArchiveWindow()
+                InsertLogText("archiveTimer_Elapsed - within archive window flag: " & isWithinArchiveWindow.ToString(), True)
 
-            'if we are not within an archive window, exit
-            If Not isWithinArchiveWindow Then
-                InsertLogText("archiveTimer_Elapsed - not within archive window, exiting.", True)
-                Exit Sub
-            End If
+                'if we are not within an archive window, exit
+                If Not isWithinArchiveWindow Then
+                    InsertLogText("archiveTimer_Elapsed - not within archive window, exiting.", True)
+                    Exit Sub
+                End If
 
-            InsertLogText("archiveTimer_Elapsed - starting archival process...", False)
+                InsertLogText("archiveTimer_Elapsed - starting archival process...", False)
 
-            'update status to reflect that the archival process is running
-            SharedServiceComponents.currentStatus = ArchivalStatus.Uploading
+                'update status to reflect that the archival process is running
+                SharedServiceComponents.currentStatus = ArchivalStatus.Uploading
+            End SyncLock
             statusTimer_Elapsed(Nothing, Nothing)
 
             ' Disabling the timer stops further ticks during an upload that runs longer than
@@ -295,7 +304,7 @@ Public Class SharedServiceComponents
             currentStatus = ArchivalStatus.ErrorCondition
 
             'Notify subscribed clients of the new count of files to upload after archival
-            WCFServerOperations.NotifySubscribedClientsOfUpload(videoFileCollection.VideoFiles.Count)
+            If videoFileCollection IsNot Nothing Then WCFServerOperations.NotifySubscribedClientsOfUpload(videoFileCollection.VideoFiles.Count)
             statusTimer_Elapsed(Nothing, Nothing)
         End Try
     End Sub
@@ -323,7 +332,7 @@ Public Class WCFServerOperations
     ''' <summary>
     ''' Shared across every service instance, so all callers see one list of callback channels.
     ''' </summary>
-    Private Shared subscribedClients As ArrayList = New ArrayList()
+    Private Shared subscribedClients As ArrayList = ArrayList.Synchronized(New ArrayList())
     ' One instance serves each session. Mono hands out a new callback proxy on every call, and its
     ' proxies never Equal anything, even themselves; the session's one holder keeps Contains and Remove working.
     Private ReadOnly sessionClient As IClientOperations = New SessionClientHolder
@@ -389,12 +398,12 @@ Public Class WCFServerOperations
 
         Dim disconnectedClients As ArrayList = New ArrayList()
 
-        ' Only CommunicationObjectAbortedException is handled. Any other exception leaves the
-        ' loop, reaches the caller, and the remaining clients are not notified.
-        For Each thisClient As IClientOperations In subscribedClients
+        ' A client that is gone (its channel aborted, faulted or timing out) is dropped, and the
+        ' others are still notified. The loop runs over a copy, so a client may subscribe meanwhile.
+        For Each thisClient As IClientOperations In subscribedClients.ToArray()
             Try
                 thisClient.StatusUpdate(Message, DateTime.Now)
-            Catch ex As Exception When TypeOf ex Is CommunicationObjectAbortedException OrElse TypeOf ex Is ObjectDisposedException ' Mono: a closed channel
+            Catch ex As Exception When TypeOf ex Is CommunicationException OrElse TypeOf ex Is TimeoutException OrElse TypeOf ex Is ObjectDisposedException ' Mono: a closed channel
                 'this should never happen (because we would have removed any aborted client from the list), but just in case a 'CommunicationObjectAbortedException' 
                 'exception is thrown, we'll remove the client from the list of subscribed clients.
                 disconnectedClients.Add(thisClient)
@@ -414,12 +423,12 @@ Public Class WCFServerOperations
 
         Dim disconnectedClients As ArrayList = New ArrayList()
 
-        For Each thisClient As IClientOperations In subscribedClients
+        For Each thisClient As IClientOperations In subscribedClients.ToArray()
             Try
                 ' Sends the count of files still waiting to upload, read from the collection
                 ' after the archival run.
                 thisClient.VideoListChanged(VideoFileCount)
-            Catch ex As Exception When TypeOf ex Is CommunicationObjectAbortedException OrElse TypeOf ex Is ObjectDisposedException ' Mono: a closed channel
+            Catch ex As Exception When TypeOf ex Is CommunicationException OrElse TypeOf ex Is TimeoutException OrElse TypeOf ex Is ObjectDisposedException ' Mono: a closed channel
                 'this should never happen (because we would have removed any aborted client from the list), but just in case a 'CommunicationObjectAbortedException' 
                 'exception is thrown, we'll remove the client from the list of subscribed clients.
                 disconnectedClients.Add(thisClient)
