@@ -13,7 +13,7 @@ Public Class VideoFile
 
     Dim debugTextWriter As TextWriter
 
-    Dim transferSize As Integer
+    Dim transferSize As Long
 
     Public Function Upload(ByRef sharedSettings As SharedSettings, ByRef debugWriter As TextWriter) As UploadStatus
 
@@ -23,6 +23,7 @@ Public Class VideoFile
             debugTextWriter = Console.Out
         End If
 
+        Dim myServiceRef As SmartEyeAPIClient = Nothing
         Try
 
             debugTextWriter.WriteLine("")
@@ -60,7 +61,7 @@ Public Class VideoFile
 
             ' Query the remote server and determine of file exists there
 
-            Dim myServiceRef As New SmartEyeAPIClient
+            myServiceRef = New SmartEyeAPIClient
             Dim myResult As UploadStatus = myServiceRef.GetEntryUploadStatus(LoginID, SystemID, EntryID)
 
             Select Case myResult
@@ -120,27 +121,29 @@ Public Class VideoFile
             debugTextWriter.WriteLine("     Maximum bandwidth: " & maxSpeed.ToString)
 
             ' We need to upload the file          
-            Dim ftp As New FluentFTP.FtpClient("ftp.example", 990, SystemID, EntryID) With {
+            ' Disposing the client closes its connection when the upload throws.
+            Using ftp As New FluentFTP.FtpClient("ftp.example", 990, SystemID, EntryID) With {
                 .EncryptionMode = FtpEncryptionMode.Explicit,
                 .SslProtocols = Security.Authentication.SslProtocols.Tls12,
                 .ValidateAnyCertificate = False,
                 .UploadRateLimit = maxSpeed / 1024
             }
 
-            debugTextWriter.Write("     Connecting to server...")
-            ftp.Connect()
-            If ftp.IsConnected = False Then
-                Throw New ApplicationException("Failed to connect to ftp.example")
-            End If
-            debugTextWriter.WriteLine("COMPLETE")
-            debugTextWriter.WriteLine("     Uploading file:")
+                debugTextWriter.Write("     Connecting to server...")
+                ftp.Connect()
+                If ftp.IsConnected = False Then
+                    Throw New ApplicationException("Failed to connect to ftp.example")
+                End If
+                debugTextWriter.WriteLine("COMPLETE")
+                debugTextWriter.WriteLine("     Uploading file:")
 
-            If ftp.UploadFile(FileNameAndPath, RemoteFileName, FtpRemoteExists.Overwrite, True, FtpVerify.Throw, Nothing) = FtpStatus.Failed Then
-                Throw New ApplicationException("Failed to upload file to ftp.example")
-            End If
+                If ftp.UploadFile(FileNameAndPath, RemoteFileName, FtpRemoteExists.Overwrite, True, FtpVerify.Throw, Nothing) = FtpStatus.Failed Then
+                    Throw New ApplicationException("Failed to upload file to ftp.example")
+                End If
 
-            debugTextWriter.WriteLine("     COMPLETE")
-            ftp.Disconnect() ' Mono: else the connection lives on (its TLS stream is rooted) until a finalizer that can deadlock
+                debugTextWriter.WriteLine("     COMPLETE")
+                ftp.Disconnect() ' Mono: else the connection lives on (its TLS stream is rooted) until a finalizer that can deadlock
+            End Using
 
             debugTextWriter.Write("     Notifying remote server of uploaded file...")
             myResult = myServiceRef.UpdateEntryUploadStatus(LoginID, SystemID, EntryID, Filename, ComputeFileMD5(FileNameAndPath))
@@ -158,6 +161,9 @@ Public Class VideoFile
 
             Throw ex
 
+        Finally
+            ' The API client's channel is dropped on every path, returns and exceptions alike.
+            If myServiceRef IsNot Nothing Then myServiceRef.Abort()
         End Try
 
     End Function

@@ -24,7 +24,8 @@ Public Class VideoFileCollection
     Public Sub Load(ByVal ReadOnlyMode As Boolean, Optional ByVal SkipMutexCheck As Boolean = False)
 
         If SkipMutexCheck = False Then
-            FileMutex = New System.Threading.Mutex(False, "Global\SmartEyeVideoFileCollection")
+            ' One handle serves every Load of this collection.
+            If FileMutex Is Nothing Then FileMutex = New System.Threading.Mutex(False, "Global\SmartEyeVideoFileCollection")
 
             Dim fileMutextSecurity = New MutexSecurity()
             Dim rule As MutexAccessRule = New MutexAccessRule(New System.Security.Principal.SecurityIdentifier(System.Security.Principal.WellKnownSidType.WorldSid, Nothing), MutexRights.FullControl, AccessControlType.Allow)
@@ -36,42 +37,50 @@ Public Class VideoFileCollection
             End If
         End If
 
-        If File.Exists(FileName) Then
+        ' A collection that cannot be read or written gives the mutex back, since no Save follows.
+        Try
+            If File.Exists(FileName) Then
 
-            Dim mySerializer As XmlSerializer = New XmlSerializer(GetType(VideoFileCollection))
-            Dim myFileStream As FileStream
-            If ReadOnlyMode = True Then
-                ' It is super important that multiple readers allowed to this file in read-only mode.
-                myFileStream = New FileStream(FileName, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
+                Dim mySerializer As XmlSerializer = New XmlSerializer(GetType(VideoFileCollection))
+                Dim myFileStream As FileStream
+                If ReadOnlyMode = True Then
+                    ' It is super important that multiple readers allowed to this file in read-only mode.
+                    myFileStream = New FileStream(FileName, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
+                Else
+                    myFileStream = New FileStream(FileName, FileMode.Open, FileAccess.ReadWrite, FileShare.Read)
+                End If
+
+                Dim myReader As StreamReader = New StreamReader(myFileStream)
+                Try
+                    Dim myVideoFileCollection As VideoFileCollection = CType(mySerializer.Deserialize(myReader), VideoFileCollection)
+                    VideoFiles = myVideoFileCollection.VideoFiles
+                Finally
+                    myReader.Close()
+                End Try
+                myReader = Nothing
+
             Else
-                myFileStream = New FileStream(FileName, FileMode.Open, FileAccess.ReadWrite, FileShare.Read)
+
+                If Directory.Exists(SharedSettings.BasePath) = False Then
+                    Directory.CreateDirectory(SharedSettings.BasePath)
+                End If
+
+                If Directory.Exists(SharedSettings.BasePath & "videos") = False Then
+                    Directory.CreateDirectory(SharedSettings.BasePath & "videos")
+                End If
+
+                ' Empty the collection on disk
+                Dim mySerializer As XmlSerializer = New XmlSerializer(GetType(VideoFileCollection))
+                Dim myWriter As StreamWriter = New StreamWriter(FileName)
+                mySerializer.Serialize(myWriter, Me)
+                myWriter.Close()
+                myWriter = Nothing
+
             End If
-
-            Dim myReader As StreamReader = New StreamReader(myFileStream)
-            Dim myVideoFileCollection As VideoFileCollection = CType(mySerializer.Deserialize(myReader), VideoFileCollection)
-            VideoFiles = myVideoFileCollection.VideoFiles
-
-            myReader.Close()
-            myReader = Nothing
-
-        Else
-
-            If Directory.Exists(SharedSettings.BasePath) = False Then
-                Directory.CreateDirectory(SharedSettings.BasePath)
-            End If
-
-            If Directory.Exists(SharedSettings.BasePath & "videos") = False Then
-                Directory.CreateDirectory(SharedSettings.BasePath & "videos")
-            End If
-
-            ' Empty the collection on disk
-            Dim mySerializer As XmlSerializer = New XmlSerializer(GetType(VideoFileCollection))
-            Dim myWriter As StreamWriter = New StreamWriter(FileName)
-            mySerializer.Serialize(myWriter, Me)
-            myWriter.Close()
-            myWriter = Nothing
-
-        End If
+        Catch When SkipMutexCheck = False
+            FileMutex.ReleaseMutex()
+            Throw
+        End Try
 
         If SkipMutexCheck = False Then
             If ReadOnlyMode = True Then
@@ -92,23 +101,26 @@ Public Class VideoFileCollection
 
     Public Sub Save()
 
-        If Directory.Exists(SharedSettings.BasePath) = False Then
-            Directory.CreateDirectory(SharedSettings.BasePath)
-        End If
+        ' The mutex that Load took is given back even when the file cannot be written.
+        Try
+            If Directory.Exists(SharedSettings.BasePath) = False Then
+                Directory.CreateDirectory(SharedSettings.BasePath)
+            End If
 
-        If Directory.Exists(SharedSettings.BasePath & "videos") = False Then
-            Directory.CreateDirectory(SharedSettings.BasePath & "videos")
-        End If
+            If Directory.Exists(SharedSettings.BasePath & "videos") = False Then
+                Directory.CreateDirectory(SharedSettings.BasePath & "videos")
+            End If
 
-        Dim myVideoSerializer As XmlSerializer = New XmlSerializer(GetType(VideoFileCollection))
-        Dim myVideoWriter As StreamWriter = New StreamWriter(FileName)
-        myVideoSerializer.Serialize(myVideoWriter, Me)
-        myVideoWriter.Close()
-        myVideoWriter = Nothing
-
-        If FileMutex IsNot Nothing Then
-            FileMutex.ReleaseMutex()
-        End If
+            Dim myVideoSerializer As XmlSerializer = New XmlSerializer(GetType(VideoFileCollection))
+            Dim myVideoWriter As StreamWriter = New StreamWriter(FileName)
+            myVideoSerializer.Serialize(myVideoWriter, Me)
+            myVideoWriter.Close()
+            myVideoWriter = Nothing
+        Finally
+            If FileMutex IsNot Nothing Then
+                FileMutex.ReleaseMutex()
+            End If
+        End Try
 
     End Sub
 
