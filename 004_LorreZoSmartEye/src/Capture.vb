@@ -432,7 +432,7 @@ Public Class Capture
             Me.Close()
         Catch ex As Exception
             If ex.Message = "Access token expired" Then
-                CustomMessageBoxManager.Show("Your video was saved successfully, but your session has expired.  The application will close and you must restart and log in to proceed.", CustomMessageBoxManager.CustomMessageBoxButtons.OK, CustomMessageBoxManager.CustomMessageBoxIcons.Exclamation)
+                CustomMessageBoxManager.Show("Your video was saved, but your session has expired, so its deal data was not.  The application will close and you must restart and log in to proceed.", CustomMessageBoxManager.CustomMessageBoxButtons.OK, CustomMessageBoxManager.CustomMessageBoxIcons.Exclamation)
                 End ' Application.Exit in a modal window ends only that window's loop under Mono
             Else
                 CustomMessageBoxManager.Show("An error has occurred.  Error details: " & ex.Message, CustomMessageBoxManager.CustomMessageBoxButtons.OK, CustomMessageBoxManager.CustomMessageBoxIcons.Critical)
@@ -516,10 +516,9 @@ Public Class Capture
 
             ' Clearing the grabber makes later calls skip this block. Save and Cancel both call
             ' StopRecording, and FormClosing calls it again.
+            PreviewPanel.Controls.Remove(videoGrabber)
+            videoGrabber.Dispose()
             videoGrabber = Nothing
-            ' The grabber control is the last child added to PreviewPanel, so removing the last
-            ' control removes it.
-            PreviewPanel.Controls.RemoveAt(PreviewPanel.Controls.Count - 1)
         End If
     End Sub
 

@@ -16,10 +16,13 @@ Public Class CustomMessageBox
     ''' </summary>
     Public Sub SetMessage(ByVal message As String)
         'Modify the size of the form to accomodate the text
-        Dim fontSize As SizeF = Me.CreateGraphics.MeasureString(message, New Drawing.Font("Segoe UI", 10, FontStyle.Bold), MessageLabel.Width)
+        Dim fontSize As SizeF
+        Using graphics As Graphics = Me.CreateGraphics, messageFont As New Drawing.Font("Segoe UI", 10, FontStyle.Bold)
+            fontSize = graphics.MeasureString(message, messageFont, MessageLabel.Width)
+        End Using
 
         'Math to decide how to modify size of form
-        If fontSize.Height > 534 - MessageLabel.Height Then
+        If fontSize.Height - MessageLabel.Height > 534 - MessageLabel.Height Then
             'Elongate the message box
             Me.Height = Me.Height + (534 - MessageLabel.Height)
 

@@ -25,5 +25,6 @@ Public Class CustomMessageBoxManager
 
         messageForm.ShowDialog()
         Show = messageForm.DialogResult
+        messageForm.Dispose()
     End Function
 End Class

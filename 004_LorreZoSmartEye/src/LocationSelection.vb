@@ -104,6 +104,7 @@ Public Class LocationSelection
             'call the columns in the selected location into memory
             Dim SEapi = New SmartEyeAPIClient
             CurrentDataFields = SEapi.GetLocationDataFields(AccessToken, CurrentLocation)
+            SEapi.Close()
 
             'now save the selected organization and location values so that they will be presented again as options the next time we launch the program
             Dim settings = LoadSettings()

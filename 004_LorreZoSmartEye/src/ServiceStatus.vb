@@ -61,12 +61,20 @@ Public Class ServiceStatus
             If serviceController.Status <> ServiceControllerStatus.Running Then Exit Sub
             clientOperations = New WCFClientOperations
             duplexChannelFactory = New DuplexChannelFactory(Of IServerOperations)(clientOperations, New NetTcpBinding(SecurityMode.None), New EndpointAddress("net.tcp://localhost:8790/SmartEyeArchiveService"))
-            serverOperations = duplexChannelFactory.CreateChannel
-            serverOperations.SubscribeForEvents()
+            Try
+                serverOperations = duplexChannelFactory.CreateChannel
+                serverOperations.SubscribeForEvents()
+            Catch ex As Exception
+                ' Running, but not listening yet: with no channel left, the next status tick tries again.
+                duplexChannelFactory.Abort()
+                serverOperations = Nothing
+                Exit Sub
+            End Try
             AddHandler clientOperations.StatusUpdated, AddressOf OnStatusUpdated
             AddHandler clientOperations.UnarchivedTransactionCountChanged, AddressOf OnUnarchivedTransactionCountChanged
             ' Pings the service every 30 seconds so a dropped channel is noticed between service
             ' callbacks.
+            If keepAliveTimer IsNot Nothing Then keepAliveTimer.Dispose()
             keepAliveTimer = New System.Timers.Timer(30000)
             AddHandler keepAliveTimer.Elapsed, AddressOf OnKeepAliveTimerElapsed
             keepAliveTimer.Start()
@@ -98,6 +106,7 @@ Public Class ServiceStatus
             ' the service runs again, which starts a new keep-alive timer.
             If serviceController.Status <> ServiceControllerStatus.Running Then
                 clientOperations = Nothing
+                If duplexChannelFactory IsNot Nothing Then duplexChannelFactory.Abort()
                 duplexChannelFactory = Nothing
                 serverOperations = Nothing
                 keepAliveTimer.Enabled = False
@@ -107,6 +116,7 @@ Public Class ServiceStatus
                 serverOperations.KeepAlive()
             Catch ex As Exception
                 clientOperations = Nothing
+                If duplexChannelFactory IsNot Nothing Then duplexChannelFactory.Abort()
                 duplexChannelFactory = Nothing
                 serverOperations = Nothing
                 EstablishWCFConnection()

@@ -292,8 +292,7 @@ Public Class Settings
             If selectionSharedSettings.AudioDevice <> "" Then
                 'Stop the existing grabber instance so only one instance is active.
                 If Not (videoGrabber Is Nothing) Then
-                    videoGrabber.StopPreview()
-                    videoGrabber = Nothing
+                    DestroyVideoGrabber()
                 End If
 
                 'An audio device is selected so start up the audio grabber and figure out what input lines it has.
@@ -313,6 +312,7 @@ Public Class Settings
                     Me.Show()
 
                     selectedAudioInputLine = audioInputDialog.selectedInputLine
+                    audioInputDialog.Dispose()
                 Else
                     'Only one input line so must select it automatically.
                     selectedAudioInputLine = inputLines(0)
@@ -437,10 +437,10 @@ Public Class Settings
     Public Sub DestroyVideoGrabber()
         If Not (videoGrabber Is Nothing) Then
             videoGrabber.StopPreview()
+            ' The grabber itself is removed: one made only to list input lines was never parented.
+            PreviewPanel.Controls.Remove(videoGrabber)
+            videoGrabber.Dispose()
             videoGrabber = Nothing
-            ' This assumes the grabber is the last control in PreviewPanel, which holds because
-            ' StartVideoPreview parents each new grabber there after the previous one is removed.
-            PreviewPanel.Controls.RemoveAt(PreviewPanel.Controls.Count - 1)
         End If
     End Sub
 

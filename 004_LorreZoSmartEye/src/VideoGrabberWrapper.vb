@@ -106,9 +106,9 @@ Public Class VideoGrabberWrapper
         videoGrabber.VideoDevice = videoGrabber.VideoDeviceIndex(sharedSettings.VideoDevice)
         videoGrabber.AudioDevice = videoGrabber.AudioDeviceIndex(sharedSettings.AudioDevice)
 
-        ' Pumps messages so the handlers can run on this thread. The loop ends once either flag is
+        ' Pumps messages so the handlers can run on this thread. The loop ends once both flags are
         ' set.
-        While Not videoDeviceSelected And Not audioDeviceSelected
+        While Not (videoDeviceSelected And audioDeviceSelected)
             Application.DoEvents()
         End While
 
@@ -142,10 +142,10 @@ Public Class VideoGrabberWrapper
         Dim NumberOfHeadingCharacters As Integer = 32
 
         ' Centres names shorter than 32 characters. Longer names are kept whole. Both Space calls
-        ' use the original length. For 27 characters, 2.5 rounds to 2 on each side, giving 31, and
+        ' use the original length. For 27 characters, 5 \ 2 gives 2 on each side, giving 31, and
         ' one leading space makes 32.
         If locationName.Length < NumberOfHeadingCharacters Then
-            locationName = Space((NumberOfHeadingCharacters - locationName.Length) / 2) & locationName & Space((NumberOfHeadingCharacters - locationName.Length) / 2)
+            locationName = Space((NumberOfHeadingCharacters - locationName.Length) \ 2) & locationName & Space((NumberOfHeadingCharacters - locationName.Length) \ 2)
             If locationName.Length < NumberOfHeadingCharacters Then
                 locationName = " " & locationName
             End If
@@ -153,6 +153,7 @@ Public Class VideoGrabberWrapper
 
         SetTextOverlay(videoGrabber, 0, font, 0, locationName)
         SetTextOverlay(videoGrabber, 1, font, videoGrabber.VideoHeight - 18, Space(5) & "%sys_time[mm/dd/yyyy hh:nn:ssam/pm]%" & Space(6))
+        font.Dispose()
 
         Return videoGrabber
 
