@@ -54,7 +54,10 @@ Public Class ArchiveServiceTests
         Dim collection = SharedUtility.LoadVideoFileCollection(False)
         collection.VideoFiles.Add(New VideoFile With {.LoginID = recording.LoginID, .EntryID = "unknown", .SystemID = settings.SystemID, .Filename = "unknown.wmv"})
         collection.Save()
-        File.WriteAllText(SharedUtility.VideoStorageFolder & "unknown.wmv", "a recording whose entry the server never made")
+        ' A recording of over 2 GB (sparse) whose entry the server never made.
+        Using unknown As New FileStream(SharedUtility.VideoStorageFolder & "unknown.wmv", FileMode.Create)
+            unknown.SetLength(3L * 1024 * 1024 * 1024)
+        End Using
         settings.BandwidthThrottlingIndex = 0
 
         Assert.True(SharedUtility.LoadVideoFileCollection(True).PerformArchival(settings, log))
@@ -81,6 +84,35 @@ Public Class ArchiveServiceTests
             recorder.StandardInput.Close()
             recorder.WaitForExit()
         End Try
+    End Sub
+
+    ''' <summary>A subscribed client: it keeps what the service sends, or fails as a channel that is gone.</summary>
+    Private Class Subscriber
+        Implements IClientOperations
+        Public Failure As Exception
+        Public ReadOnly Received As New List(Of String)
+        Public Sub StatusUpdate(Message As String, MessageDateTime As Date) Implements IClientOperations.StatusUpdate
+            If Failure IsNot Nothing Then Throw Failure
+            Received.Add(Message)
+        End Sub
+        Public Sub VideoListChanged(VideoFileCount As Integer) Implements IClientOperations.VideoListChanged
+            If Failure IsNot Nothing Then Throw Failure
+            Received.Add(VideoFileCount.ToString())
+        End Sub
+    End Class
+
+    <Fact>
+    Public Sub StatusAndUploadNewsReachLiveClientsAndDropThoseThatAreGone()
+        Dim clients = CType(GetType(WCFServerOperations).GetField("subscribedClients", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing), ArrayList)
+        Dim live As New Subscriber
+        clients.Clear()
+        clients.AddRange({New Subscriber With {.Failure = New ServiceModel.CommunicationObjectFaultedException()}, New Subscriber With {.Failure = New TimeoutException()}, live})
+
+        WCFServerOperations.UpdateSubscribedClients("Service running, status = IDLE")
+        WCFServerOperations.NotifySubscribedClientsOfUpload(3)
+
+        Assert.Equal({"Service running, status = IDLE", "3"}, live.Received)
+        Assert.Same(live, Assert.Single(clients.Cast(Of Object)))
     End Sub
 
     <Fact>

@@ -291,6 +291,8 @@ Public Class ClientTests
                     Assert.Null(Answering(True, Sub() CallPrivate(settings, "DevicesList_ItemMouseClick", Nothing, New ListViewItemEventArgs(device))))
                 Next
                 Assert.IsType(Of VidGrab.VideoGrabber)(settings.PreviewPanel.Controls(settings.PreviewPanel.Controls.Count - 1))
+                Assert.Single(settings.PreviewPanel.Controls.OfType(Of VidGrab.VideoGrabber))
+                Assert.Contains(settings.ErrorLabel, settings.PreviewPanel.Controls.Cast(Of Control))
             End Using
         Finally
             Environment.SetEnvironmentVariable("VIDGRAB_DEVICES", Nothing)
@@ -325,6 +327,34 @@ Public Class ClientTests
             Assert.EndsWith(": second", operations.RadListControl1.Items(0).Text)
             Assert.EndsWith(": first", operations.RadListControl1.Items(1).Text)
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub StatusConnectsOnceAServiceReportedRunningListens()
+        Const lockFile As String = "/tmp/SmartEyeArchiveService.lock"
+        Environment.SetEnvironmentVariable("SMARTEYE_ARCHIVE_SERVICE", IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "SmartEyeArchiveService.exe"))
+        ' A live process in the lock file: the service manager says Running before the service listens.
+        IO.File.WriteAllText(lockFile, Process.GetCurrentProcess().Id.ToString())
+        Dim host As New ServiceModel.ServiceHost(GetType(WCFServerOperations))
+        Try
+            ServiceStatus.EstablishServiceConnection()
+            Assert.Null(ServiceStatus.serverOperations)
+
+            host.AddServiceEndpoint(GetType(IServerOperations), New ServiceModel.NetTcpBinding(ServiceModel.SecurityMode.None), "net.tcp://localhost:8790/SmartEyeArchiveService")
+            host.Open()
+            For tries = 1 To 50
+                If ServiceStatus.statusMessages.Count > 0 Then Exit For
+                Threading.Thread.Sleep(100)
+            Next
+            Assert.EndsWith(": Subscription request received from client.", CStr(Assert.Single(ServiceStatus.statusMessages)))
+        Finally
+            IO.File.Delete(lockFile)
+            For Each timer In {"serviceStatusTimer", "keepAliveTimer"}
+                Dim running = CType(GetType(ServiceStatus).GetField(timer, BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing), Timers.Timer)
+                If running IsNot Nothing Then running.Stop()
+            Next
+            host.Abort()
+        End Try
     End Sub
 
     <Fact>

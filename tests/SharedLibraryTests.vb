@@ -64,4 +64,14 @@ Public Class SharedLibraryTests
         Assert.Equal("E-1.wmv", saved.Filename)
     End Sub
 
+    <Fact>
+    Public Sub UnreadableCollectionFailsAndLeavesTheCollectionToOthers()
+        File.WriteAllText(SharedSettings.BasePath & "videofilecollection.xml", "<VideoFileCollection><VideoFiles>")
+        Assert.Throws(Of InvalidOperationException)(Sub() SharedUtility.LoadVideoFileCollection(True))
+
+        ' Another thread, as the service's next archive tick, opens it once it is readable again.
+        File.Delete(SharedSettings.BasePath & "videofilecollection.xml")
+        Assert.Empty(Threading.Tasks.Task.Run(Function() SharedUtility.LoadVideoFileCollection(True)).Result.VideoFiles)
+    End Sub
+
 End Class
