@@ -330,6 +330,25 @@ Public Class ClientTests
     End Sub
 
     <Fact>
+    Public Sub StatusMessageHandlersRunWithTheMessageListFree()
+        ' Main's handler waits on the UI thread, where Service Operations opening locks the list.
+        Dim listFree As Boolean
+        Dim handler As ServiceStatus.StatusUpdatedEventHandler =
+            Sub(message, time) listFree = Threading.Tasks.Task.Run(Function()
+                                                                        If Not Threading.Monitor.TryEnter(ServiceStatus.statusMessages, 2000) Then Return False
+                                                                        Threading.Monitor.Exit(ServiceStatus.statusMessages)
+                                                                        Return True
+                                                                    End Function).Result
+        AddHandler ServiceStatus.StatusUpdated, handler
+        Try
+            ServiceStatus.OnStatusUpdated("Service running, status = IDLE", Date.Now)
+        Finally
+            RemoveHandler ServiceStatus.StatusUpdated, handler
+        End Try
+        Assert.True(listFree)
+    End Sub
+
+    <Fact>
     Public Sub StatusConnectsOnceAServiceReportedRunningListens()
         Const lockFile As String = "/tmp/SmartEyeArchiveService.lock"
         Environment.SetEnvironmentVariable("SMARTEYE_ARCHIVE_SERVICE", IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "SmartEyeArchiveService.exe"))

@@ -90,9 +90,10 @@ Public Class ServiceStatus
                 ' lose the one at index 100.
                 statusMessages.RemoveRange(MAXIMUM_STATUS_MESSAGES, statusMessages.Count - MAXIMUM_STATUS_MESSAGES)
             End If
-            ' Subscribers run while statusMessages is still locked.
-            RaiseEvent StatusUpdated(Message, MessageDateTime)
         End SyncLock
+        ' Subscribers run once statusMessages is unlocked: their Invoke waits for the UI thread,
+        ' which takes the same lock when Service Operations opens.
+        RaiseEvent StatusUpdated(Message, MessageDateTime)
     End Sub
 
     Public Shared Sub OnUnarchivedTransactionCountChanged(VideoFileCount As Integer)
