@@ -291,9 +291,7 @@ Public Class Settings
 
             If selectionSharedSettings.AudioDevice <> "" Then
                 'Stop the existing grabber instance so only one instance is active.
-                If Not (videoGrabber Is Nothing) Then
-                    DestroyVideoGrabber()
-                End If
+                DestroyVideoGrabber()
 
                 'An audio device is selected so start up the audio grabber and figure out what input lines it has.
                 videoGrabber = VideoGrabberWrapper.CreateVideoGrabber(selectionSharedSettings, SessionData.CurrentLocation.LocationName)
