@@ -18,7 +18,7 @@ case "$1" in
 start)
   stop
   mkdir -p "$state"
-  if [ ! -f "$exe" ] || [ -n "$(find stubs/VendorServers 001_LorreZoSmartEye/src 005_LorreZoSmartEyeSmartEyeServer/src -type f -newer "$exe" -not -path '*/obj/*' -not -path '*/bin/*')" ]; then
+  if [ ! -f "$exe" ] || [ -n "$(find stubs/VendorServers LorreZo.SmartEye.Shared/src LorreZo.SmartEye.SmartEyeServer/src -type f -newer "$exe" -not -path '*/obj/*' -not -path '*/bin/*')" ]; then
     dotnet build stubs/VendorServers/VendorServers.vbproj -nologo -v q || exit 1
   fi
   # One certificate for the machine (not per state folder), trusted by Mono through the system store.

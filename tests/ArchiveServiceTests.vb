@@ -5,8 +5,8 @@ Imports LorreZo.SmartEye.API
 Imports Xunit
 
 ''' <summary>
-''' The archive service (002) and the archival it runs (001), against the vendor stand-in that
-''' test.sh starts: J10 archival and throttling, J9 the archive window and the service's start.
+''' The archive service and the archival it runs, against the vendor stand-in that
+''' test.sh starts: archival and throttling, the archive window and the service's start.
 ''' </summary>
 Public Class ArchiveServiceTests
     Implements IDisposable

@@ -8,7 +8,7 @@ Imports Telerik.WinControls.UI
 Imports Xunit
 
 ''' <summary>
-''' The client (004): one test a job (J1-J8) through its forms, then their rules. Forms need a
+''' The client: one test a job through its forms, then their rules. Forms need a
 ''' display (test.sh starts Xvfb when none is set); message boxes are answered by a timer.
 ''' </summary>
 Public Class ClientTests
@@ -60,7 +60,7 @@ Public Class ClientTests
         Return New DataField With {.ID = id, .Label = id, .DataType = type, .IsRequired = required, .IsCustom = custom}
     End Function
 
-    ' J1
+    ' The splash screen and the update check
     <Fact>
     Public Sub SplashShowsVersionAndYearAndAltUSkipsTheUpdateCheck()
         MiscMethods.appVersionString = "1.0.0.0"
@@ -74,7 +74,7 @@ Public Class ClientTests
         End Using
     End Sub
 
-    ' J2
+    ' Sign-in
     <Fact>
     Public Sub SignInBrowserHandsBackTheRedirectWithItsCode()
         Dim probe As New TcpListener(IPAddress.Loopback, 0)
@@ -146,7 +146,7 @@ Public Class ClientTests
         End Using
     End Sub
 
-    ' J3
+    ' Location selection
     <Fact>
     Public Sub LocationSelectionFiltersByOrganizationPreselectsTheLastChoiceAndRefusesReadOnly()
         SessionData.LocationList = New List(Of Location) From {
@@ -172,7 +172,7 @@ Public Class ClientTests
         End Using
     End Sub
 
-    ' J4
+    ' The main screen
     <Fact>
     Public Sub MainShowsTheUnarchivedCountAndServiceStateAndReportsAMissingDevice()
         Dim videoFiles As VideoFileCollection = SharedUtility.LoadVideoFileCollection(False)
@@ -202,7 +202,7 @@ Public Class ClientTests
         End Using
     End Sub
 
-    ' J5
+    ' A new recording
     <Fact>
     Public Sub CaptureRefusesEmptyRequiredFieldsAndAShortYearThenSavesTheValues()
         SessionData.CurrentEntry = New Entry With {.EntryID = "E1", .VidCapFileName = "E1.wmv"}
@@ -252,7 +252,7 @@ Public Class ClientTests
         Assert.Equal("LONG", entry.CustomFields(1).TextValue)
     End Sub
 
-    ' J6
+    ' Settings
     <Fact>
     Public Sub SettingsThrottlingRuleAndSaveWriteTheSchedule()
         Dim saved As SharedSettings = SharedUtility.LoadSettings()
@@ -313,7 +313,7 @@ Public Class ClientTests
         End Using
     End Sub
 
-    ' J7
+    ' The archive service status
     <Fact>
     Public Sub ServiceOperationsListsMessagesNewestFirstAndSaysWhenTheServiceIsMissing()
         ServiceStatus.OnStatusUpdated("first", #1/2/2024 10:00:00 AM#)
@@ -386,7 +386,7 @@ Public Class ClientTests
         Assert.EndsWith(": message 6", CStr(ServiceStatus.statusMessages(99)))
     End Sub
 
-    ' J8
+    ' The message box
     <Fact>
     Public Sub MessageBoxAnswersOkCancelYesAndNo()
         Dim show = Function(buttons As CustomMessageBoxManager.CustomMessageBoxButtons, leftButton As Boolean)

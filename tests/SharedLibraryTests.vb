@@ -2,7 +2,7 @@ Imports System.IO
 Imports Xunit
 
 ''' <summary>
-''' The shared library (001): settings and the video file collection on disk.
+''' The shared library: settings and the video file collection on disk.
 ''' </summary>
 Public Class SharedLibraryTests
     Implements IDisposable

@@ -2,7 +2,7 @@ Imports LorreZo.SmartEye.SmartEyeServer
 Imports Xunit
 
 ''' <summary>
-''' J11: the older SmartEyeServer's client (005) against the vendor stand-in that test.sh starts.
+''' The older SmartEyeServer's client against the vendor stand-in that test.sh starts.
 ''' </summary>
 Public Class SmartEyeServerTests
     <Fact>

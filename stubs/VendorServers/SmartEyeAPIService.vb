@@ -1,5 +1,5 @@
 ' Stands in for the vendor's SmartEye API (WCF over basicHttpBinding, contract API.ISmartEyeAPI of
-' 001): access tokens of the sign-in stand-in, locations, data fields, entries and upload status.
+' the shared library): access tokens of the sign-in stand-in, locations, data fields, entries and upload status.
 Imports System.ServiceModel
 Imports System.Threading.Tasks
 Imports LorreZo.SmartEye.API

@@ -1,4 +1,4 @@
-' Stands in for the vendor's older SmartEyeServer (WCF over basicHttpBinding, 005's ISmartEyeServer):
+' Stands in for the vendor's older SmartEyeServer (WCF over basicHttpBinding, the SmartEyeServer reference's ISmartEyeServer):
 ' the same data as the SmartEye API, with login name and password instead of a token, and VoidEntry.
 Imports System.ServiceModel
 Imports LorreZo.SmartEye.SmartEyeServer
