@@ -320,7 +320,7 @@ Public Class ClientTests
         ServiceStatus.OnStatusUpdated("second", #1/2/2024 10:01:00 AM#)
 
         Using operations As New ServiceOperations
-            Dim message As String = Answering(True, Sub() CallPrivate(operations, "ServiceStatus_Shown", Nothing, EventArgs.Empty))
+            Dim message As String = Answering(True, Sub() CallPrivate(operations, "ServiceOperations_Shown", Nothing, EventArgs.Empty))
             Assert.StartsWith("The SmartEye Archive Service does not appear to be installed", message)
             Assert.Equal("Service not installed", operations.ServiceStatusLabel.Text)
             Assert.False(operations.StartButton.Enabled Or operations.StopButton.Enabled)

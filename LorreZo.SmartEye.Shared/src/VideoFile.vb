@@ -189,9 +189,9 @@ Public Class VideoFile
         Dim stringBuilder As New System.Text.StringBuilder()
 
         ' Loop through each bytes and format it as a hex digit.
-        For Each data1 As Byte In hash
-            stringBuilder.Append(String.Format("{0:X2}", data1))
-        Next data1
+        For Each hashByte As Byte In hash
+            stringBuilder.Append(String.Format("{0:X2}", hashByte))
+        Next hashByte
         ' Return the hexadecimal string.
         Return stringBuilder.ToString()
 

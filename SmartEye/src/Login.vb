@@ -132,8 +132,8 @@ Public Class Login
             SetWaitCursor()
 
             ' Authenticate the user via the 2nd layer of the security model
-            Dim client2 As New API.SmartEyeAPIClient
-            SessionData.LoginID = client2.AuthenticateLogin(accessToken)
+            Dim apiClient As New API.SmartEyeAPIClient
+            SessionData.LoginID = apiClient.AuthenticateLogin(accessToken)
 
             ' -1 is the service's rejection value. Nothing has been saved to settings or
             ' SessionData at this point.
@@ -153,7 +153,7 @@ Public Class Login
             SessionData.AccessToken = accessToken
 
             ' Load location security list for the current user
-            SessionData.LocationList = client2.GetLocations(accessToken)
+            SessionData.LocationList = apiClient.GetLocations(accessToken)
 
             ' A Nothing list and an empty list are treated alike. The Login form stays open for
             ' another attempt.
@@ -180,7 +180,7 @@ Public Class Login
                 ' Set the CurrentLocation
                 SessionData.CurrentLocation = SessionData.LocationList.Item(0)
 
-                SessionData.CurrentDataFields = client2.GetLocationDataFields(accessToken, SessionData.CurrentLocation)
+                SessionData.CurrentDataFields = apiClient.GetLocationDataFields(accessToken, SessionData.CurrentLocation)
 
                 ' Main is shown before Login closes, so an application window is always open.
                 Dim MainForm As New Main

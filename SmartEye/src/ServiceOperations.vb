@@ -12,7 +12,7 @@ Public Class ServiceOperations
     Public Delegate Sub ChangeStopButtonStatusCallBack(Enabled As Boolean)
     Public Delegate Sub InsertStatusItemCallBack(NewItem As RadListDataItem)
 
-    Private Sub ServiceStatus_Shown(sender As Object, e As EventArgs) Handles Me.Shown
+    Private Sub ServiceOperations_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         Try
             Me.Text = GenerateFormTitle("Service Operations")
 
@@ -173,8 +173,8 @@ Public Class ServiceOperations
             ' Newest items sit at index 0, so trimming from the end keeps the 100 most recent.
             ' Removing from the highest index down keeps lower indices valid: 103 items removes
             ' 102, 101 and 100, leaving 0 to 99.
-            If RadListControl1.Items.Count > 100 Then
-                For CurrentIndex As Integer = RadListControl1.Items.Count - 1 To 100 Step -1
+            If RadListControl1.Items.Count > MAXIMUM_STATUS_MESSAGES Then
+                For CurrentIndex As Integer = RadListControl1.Items.Count - 1 To MAXIMUM_STATUS_MESSAGES Step -1
                     RadListControl1.Items.RemoveAt(CurrentIndex)
                 Next
             End If

@@ -405,7 +405,7 @@ Partial Class Settings
     Friend WithEvents SaveButton As Telerik.WinControls.UI.RadButtonElement
     Friend WithEvents CancelButton As Telerik.WinControls.UI.RadButtonElement
     Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
-    Friend WithEvents object_a8b69e6d_2d4a_4e71_bcb7_c8dbf88ef303 As Telerik.WinControls.RootRadElement
+    Friend WithEvents RootRadElement1 As Telerik.WinControls.RootRadElement
     Friend WithEvents RadPageView1 As Telerik.WinControls.UI.RadPageView
     Friend WithEvents DevicePage As Telerik.WinControls.UI.RadPageViewPage
     Friend WithEvents ArchivalPage As Telerik.WinControls.UI.RadPageViewPage
@@ -418,7 +418,7 @@ Partial Class Settings
     Friend WithEvents ErrorLabel As Telerik.WinControls.UI.RadLabel
     Friend WithEvents DevicesList As Telerik.WinControls.UI.RadListView
     Friend WithEvents IconList As System.Windows.Forms.ImageList
-    Friend WithEvents object_d00c2ee6_36eb_485d_93a9_c8a34405208d As Telerik.WinControls.RootRadElement
+    Friend WithEvents RootRadElement2 As Telerik.WinControls.RootRadElement
     Friend WithEvents ArchiveScheduleGrid As Telerik.WinControls.UI.RadGridView
     Friend WithEvents RadLabel3 As Telerik.WinControls.UI.RadLabel
     Friend WithEvents ArchiveGridImageList As System.Windows.Forms.ImageList
