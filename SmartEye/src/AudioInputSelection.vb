@@ -26,11 +26,9 @@ Public Class AudioInputSelection
             AudioInputDropdown.Items.Clear()
 
             'Add elements to dropdown
-            Dim list As RadListDataItem
             ' Items keep array order, so SelectedIndex 0 preselects the first line in the array.
             For Each line As String In audioInputLines
-                list = New RadListDataItem(line)
-                AudioInputDropdown.Items.Add(list)
+                AudioInputDropdown.Items.Add(New RadListDataItem(line))
             Next
 
             'Show first item

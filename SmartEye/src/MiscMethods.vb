@@ -21,8 +21,7 @@ Module MiscMethods
     Public appVersionString As String
 
     Public Function GenerateFormTitle(ByVal FormName As String)
-        Dim versionString As String = appVersionString
-        Dim titleString As String = "SmartEye " & versionString
+        Dim titleString As String = "SmartEye " & appVersionString
         If FormName <> "" Then titleString &= " :: " & FormName
         Return titleString
     End Function

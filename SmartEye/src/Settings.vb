@@ -539,7 +539,7 @@ Public Class Settings
     End Sub
 
     Private goodMultiselectStartingCell As Boolean = False
-    Private newArchiveTypeFromMultiselect As SharedSettings.HourArchiveTypes = 0
+    Private newArchiveTypeFromMultiselect As SharedSettings.HourArchiveTypes = SharedSettings.HourArchiveTypes.[Nothing]
 
     ''' <summary>
     ''' The next type is taken from the cell where the drag starts, and the whole drag applies that

@@ -54,11 +54,11 @@ Public Class VideoGrabberWrapper
     ''' </summary>
     Public Shared Function CreateVideoGrabber(ByVal sharedSettings As SharedSettings, ByVal locationName As String) As VidGrab.VideoGrabber
 
-        Dim deviceLevelExistence As ConfirmDeviceCompressorExistenceReturnType
+        Dim deviceCompressorExistence As ConfirmDeviceCompressorExistenceReturnType
         Dim videoGrabber As VidGrab.VideoGrabber
 
-        deviceLevelExistence = ConfirmDeviceCompressorExistence(sharedSettings)
-        With deviceLevelExistence
+        deviceCompressorExistence = ConfirmDeviceCompressorExistence(sharedSettings)
+        With deviceCompressorExistence
             If Not .VideoDeviceExists Then
                 Throw New ApplicationException("Specified video recording device not found.")
             End If
@@ -166,7 +166,6 @@ Public Class VideoGrabberWrapper
 
         Dim videoGrabber As VidGrab.VideoGrabber = New VidGrab.VideoGrabber
         Dim audioDevices As String
-        Dim audioDevicesArray() As String
 
         videoGrabber.LicenseString = "VIDEOGRABBER-LICENSE-KEY"
 
@@ -178,8 +177,7 @@ Public Class VideoGrabberWrapper
             ' CRLF is reduced to LF so both line endings split the same way. A trailing line break
             ' leaves an empty last entry.
             audioDevices = audioDevices.Replace(Chr(13) & Chr(10), Chr(10))
-            audioDevicesArray = audioDevices.Split(Chr(10))
-            GetAvailableAudioDevices = audioDevicesArray
+            GetAvailableAudioDevices = audioDevices.Split(Chr(10))
         End If
 
     End Function
@@ -191,7 +189,6 @@ Public Class VideoGrabberWrapper
 
         Dim videoGrabber As VidGrab.VideoGrabber = New VidGrab.VideoGrabber
         Dim videoDevices As String
-        Dim videoDevicesArray() As String
 
         videoGrabber.LicenseString = "VIDEOGRABBER-LICENSE-KEY"
 
@@ -201,8 +198,7 @@ Public Class VideoGrabberWrapper
             GetAvailableVideoDevices = Nothing
         Else
             videoDevices = videoDevices.Replace(Chr(13) & Chr(10), Chr(10))
-            videoDevicesArray = videoDevices.Split(Chr(10))
-            GetAvailableVideoDevices = videoDevicesArray
+            GetAvailableVideoDevices = videoDevices.Split(Chr(10))
         End If
 
     End Function
