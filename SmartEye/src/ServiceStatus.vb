@@ -6,7 +6,7 @@ Imports SmartEyeWCFInterfaces = LorreZo.SmartEye
 
 ''' <summary>
 ''' Shared, process-wide connection state: polls the archive service every second and keeps a duplex
-''' named-pipe channel to it while it is running.
+''' TCP channel to it while it is running.
 ''' </summary>
 Public Class ServiceStatus
     Public Const MAXIMUM_STATUS_MESSAGES As Integer = 100
